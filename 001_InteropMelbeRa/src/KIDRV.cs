@@ -239,6 +239,12 @@ namespace Interop.MelbeRa
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(1006)]
 		public virtual extern short AutoLink([In] short Port = 1, [In] int Speed = 9600);
+
+		public virtual extern event _KIMeterEvents_NewATDataEventHandler NewATData;
+
+		public virtual extern event _KIMeterEvents_TimerEventHandler Timer;
+
+		public virtual extern event _KIMeterEvents_NewDataEventHandler NewData;
 	}
 
 	[ComImport]
@@ -292,15 +298,12 @@ namespace Interop.MelbeRa
 	/// These delegates are hidden and not visible to COM. They exist only for the managed event
 	/// wrapper.
 	/// </summary>
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public delegate void _KIMeterEvents_NewATDataEventHandler([In][MarshalAs(UnmanagedType.IDispatch)] object AtObj, [In] int ErrorState);
 
 	[ComVisible(false)]
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
 	public delegate void _KIMeterEvents_NewDataEventHandler([In] double Power, [In] int ErrorState);
 
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public delegate void _KIMeterEvents_TimerEventHandler([In] int ErrorState);
 }

@@ -347,6 +347,15 @@ namespace Interop.MelbeRa {
         [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [global::System.Runtime.InteropServices.DispIdAttribute(2)]
         public virtual extern bool GetMessage([global::System.Runtime.InteropServices.InAttribute()] int MsgNo);
+        
+        [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        [global::System.Runtime.InteropServices.DispIdAttribute(3)]
+        public virtual extern int PartCount();
+        
+        [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        [global::System.Runtime.InteropServices.DispIdAttribute(4)]
+        [return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.BStr)]
+        public virtual extern string Part([global::System.Runtime.InteropServices.InAttribute()] int n);
     }
     
     [global::System.Runtime.InteropServices.GuidAttribute("D8F3BBF0-292A-4903-BE34-1E6FE505DA6A")]
@@ -392,6 +401,15 @@ namespace Interop.MelbeRa {
         [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [global::System.Runtime.InteropServices.DispIdAttribute(2)]
         bool GetMessage([global::System.Runtime.InteropServices.InAttribute()] int MsgNo);
+        
+        [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        [global::System.Runtime.InteropServices.DispIdAttribute(3)]
+        int PartCount();
+        
+        [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        [global::System.Runtime.InteropServices.DispIdAttribute(4)]
+        [return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.BStr)]
+        string Part([global::System.Runtime.InteropServices.InAttribute()] int n);
     }
     
     [global::System.Runtime.InteropServices.GuidAttribute("F55C857F-2520-41D1-A54D-75E5D345959B")]

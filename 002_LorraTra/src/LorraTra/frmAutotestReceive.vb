@@ -36,6 +36,12 @@ Public Class frmAutotestReceive
         General.Application.Run("ShowForm", ModNum)
     End Sub
 
+    Public Sub New(ByVal app As Excel.Application)
+        ' Set the shared Application first, because the Run call below goes through it.
+        Application = app
+        frmThis = General.Application.Run("NewForm", ModNum)
+    End Sub
+
     Public Sub Dispose() Implements System.IDisposable.Dispose
         Dispose(True)
         GC.SuppressFinalize(Me)

@@ -43,12 +43,12 @@ Public Class frmKitsPrefs
 
 #Region "Private methods"
 
-    Private Sub cmdCancel_Click()
+    Private Sub cmdCancel_Click() Handles cmdCancel.Click
         frmThis = Nothing
-        MIVETORCommon2003.General.Application.Run("DestroyForm", ModNum)
+        General.Application.Run("DestroyForm", ModNum)
     End Sub
 
-    Private Sub cmdOK_Click()
+    Private Sub cmdOK_Click() Handles cmdOK.Click
         Dim ex As Exception
 
         Try
@@ -86,7 +86,7 @@ Public Class frmKitsPrefs
             Canceled = False
 
             frmThis = Nothing
-            MIVETORCommon2003.General.Application.Run("DestroyForm", ModNum)
+            General.Application.Run("DestroyForm", ModNum)
 
         Catch ex
             MsgBox(ex.Message)
@@ -100,10 +100,13 @@ Public Class frmKitsPrefs
     Private Sub chkAllowManualEntry_MouseUp(ByVal Button As Short, _
                     ByVal Shift As Short, _
                     ByVal X As Single, _
-                    ByVal Y As Single)
+                    ByVal Y As Single) Handles chkAllowManualEntry.MouseUp
 
-        ' The dialog receives the new check state and a reference back to this form.
+        ' The dialog receives the new check state, the stored password and a reference back to
+        ' this form.
+        frmAskPass = New frmSecurity(General.Application)
         frmAskPass.bEnabled = chkAllowManualEntry.Value
+        frmAskPass.strPass = oSettings.ManualEntryPassword
 
         frmAskPass.frmPrefs = Me
         frmAskPass.Show()
@@ -111,14 +114,24 @@ Public Class frmKitsPrefs
     End Sub
 
     Private Sub chkAllowManualEntry_KeyUp(ByVal KeyCode As Microsoft.Vbe.Interop.Forms.ReturnInteger, _
-                            ByVal Shift As Short)
+                            ByVal Shift As Short) Handles chkAllowManualEntry.KeyUp
 
+        frmAskPass = New frmSecurity(General.Application)
         frmAskPass.bEnabled = chkAllowManualEntry.Value
+        frmAskPass.strPass = oSettings.ManualEntryPassword
 
         frmAskPass.frmPrefs = Me
         frmAskPass.Show()
     End Sub
 
+    ''' <summary>
+    ''' Called by the password form when it closes. bEnabled is True when manual entry was unlocked
+    ''' with the right password, so the box is unticked then and ticked in every other case.
+    ''' </summary>
+    Public Sub SetSecurity(ByVal bEnabled As Boolean, ByVal strPass As String)
+        oSettings.ManualEntryPassword = strPass
+        chkAllowManualEntry.Value = Not bEnabled
+    End Sub
 
 #End Region
 
@@ -139,31 +152,31 @@ Public Class frmKitsPrefs
                         ' Fields declared WithEvents are fetched through the host's typed Run
                         ' calls. The plain fields further down are assigned straight from the
                         ' collection.
-                        Me.cboPort = MIVETORCommon2003.General.Application.Run("FormCombo", ModNum, Name)
+                        Me.cboPort = General.Application.Run("FormCombo", ModNum, Name)
                     Case "CheckShowBottomLogArea"
-                        Me.CheckShowBottomLogArea = MIVETORCommon2003.General.Application.Run("FormCheckbox", ModNum, Name)
+                        Me.CheckShowBottomLogArea = General.Application.Run("FormCheckbox", ModNum, Name)
                     Case "chkAllowManualEntry"
-                        Me.chkAllowManualEntry = MIVETORCommon2003.General.Application.Run("FormCheckbox", ModNum, Name)
+                        Me.chkAllowManualEntry = General.Application.Run("FormCheckbox", ModNum, Name)
                     Case "chkDisplaySheetTabs"
-                        Me.chkDisplaySheetTabs = MIVETORCommon2003.General.Application.Run("FormCheckbox", ModNum, Name)
+                        Me.chkDisplaySheetTabs = General.Application.Run("FormCheckbox", ModNum, Name)
                     Case "chkHideExcelBars"
-                        Me.chkHideExcelBars = MIVETORCommon2003.General.Application.Run("FormCheckbox", ModNum, Name)
+                        Me.chkHideExcelBars = General.Application.Run("FormCheckbox", ModNum, Name)
                     Case "chkHideFormularBar"
-                        Me.chkHideFormularBar = MIVETORCommon2003.General.Application.Run("FormCheckbox", ModNum, Name)
+                        Me.chkHideFormularBar = General.Application.Run("FormCheckbox", ModNum, Name)
                     Case "chkPrintExtendedProject"
-                        Me.chkPrintExtendedProject = MIVETORCommon2003.General.Application.Run("FormCheckbox", ModNum, Name)
+                        Me.chkPrintExtendedProject = General.Application.Run("FormCheckbox", ModNum, Name)
                     Case "chkPrintFormulaSection"
-                        Me.chkPrintFormulaSection = MIVETORCommon2003.General.Application.Run("FormCheckbox", ModNum, Name)
+                        Me.chkPrintFormulaSection = General.Application.Run("FormCheckbox", ModNum, Name)
                     Case "chkShowExtendedProject"
-                        Me.chkShowExtendedProject = MIVETORCommon2003.General.Application.Run("FormCheckbox", ModNum, Name)
+                        Me.chkShowExtendedProject = General.Application.Run("FormCheckbox", ModNum, Name)
                     Case "chkShowFormulaSection"
-                        Me.chkShowFormulaSection = MIVETORCommon2003.General.Application.Run("FormCheckbox", ModNum, Name)
+                        Me.chkShowFormulaSection = General.Application.Run("FormCheckbox", ModNum, Name)
                     Case "cmdCancel"
-                        Me.cmdCancel = MIVETORCommon2003.General.Application.Run("FormButton", ModNum, Name)
+                        Me.cmdCancel = General.Application.Run("FormButton", ModNum, Name)
                     Case "cmdFindPort"
-                        Me.cmdFindPort = MIVETORCommon2003.General.Application.Run("FormButton", ModNum, Name)
+                        Me.cmdFindPort = General.Application.Run("FormButton", ModNum, Name)
                     Case "cmdOK"
-                        Me.cmdOK = MIVETORCommon2003.General.Application.Run("FormButton", ModNum, Name)
+                        Me.cmdOK = General.Application.Run("FormButton", ModNum, Name)
                     Case "txtAutotestWait"
                         Me.txtAutotestWait = frmThis.Controls.Item(i - 1)
                     Case "MultiPage1"
@@ -196,7 +209,7 @@ Public Class frmKitsPrefs
     ''' </summary>
     Public Sub Show()
         ConnectHandler()
-        MIVETORCommon2003.General.Application.Run("ShowForm", ModNum)
+        General.Application.Run("ShowForm", ModNum)
     End Sub
 
     ''' <summary>
@@ -204,11 +217,11 @@ Public Class frmKitsPrefs
     ''' created sets it for all of them.
     ''' </summary>
     Public Sub New(ByVal app As Microsoft.Office.Interop.Excel.Application)
-        MIVETORCommon2003.General.Application = app
+        General.Application = app
 
         ' The host creates the user form for this module number. The control fields stay Nothing
         ' until Show calls ConnectHandler.
-        frmThis = MIVETORCommon2003.General.Application.Run("NewForm", ModNum)
+        frmThis = General.Application.Run("NewForm", ModNum)
     End Sub
 
 
@@ -253,7 +266,7 @@ Public Class frmKitsPrefs
                 Label4 = Nothing
 
                 frmThis = Nothing
-                MIVETORCommon2003.General.Application.Run("DestroyForm", ModNum)
+                General.Application.Run("DestroyForm", ModNum)
 
             Catch ex As Exception
             End Try

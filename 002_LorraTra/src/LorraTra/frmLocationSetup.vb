@@ -125,7 +125,7 @@ Partial Public Class frmLocationSetup
         ValidateRefLogic = Valid
     End Function
 
-    Private Sub cmdApply_Click()
+    Private Sub cmdApply_Click() Handles cmdApply.Click
         TerminalAName = txtLocationAName.Value
         TerminalBName = txtLocationBName.Value
         ' Val gives 0 for empty or non-numeric text rather than raising an error.
@@ -141,12 +141,12 @@ Partial Public Class frmLocationSetup
         Canceled = False
     End Sub
 
-    Private Sub cmdCancel_Click()
+    Private Sub cmdCancel_Click() Handles cmdCancel.Click
         frmThis = Nothing
         General.Application.Run("DestroyForm", ModNum)
     End Sub
 
-    Private Sub cmdOK_Click()
+    Private Sub cmdOK_Click() Handles cmdOK.Click
         Call cmdApply_Click()
         ' The dialog stays open only if Canceled is still True after Apply.
         If Canceled Then Exit Sub
@@ -154,11 +154,11 @@ Partial Public Class frmLocationSetup
         General.Application.Run("DestroyForm", ModNum)
     End Sub
 
-    Private Sub txtNoFibres_Change()
+    Private Sub txtNoFibres_Change() Handles txtNoFibres.Change
         FibreCount = Val(txtNoFibres.Value)
     End Sub
 
-    Private Sub txtLocationAName_Change()
+    Private Sub txtLocationAName_Change() Handles txtLocationAName.Change
         ' Errors from updating the combo are ignored so typing in the name box is never
         ' interrupted.
         Try
@@ -167,11 +167,23 @@ Partial Public Class frmLocationSetup
         End Try
     End Sub
 
-    Private Sub txtLocationBName_Change()
+    Private Sub txtLocationBName_Change() Handles txtLocationBName.Change
         Try
             UpdateLocationCombo()
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Refills the meter-location list with the two terminal names, A first, so that ListIndex + 1
+    ''' is the connected meter (1 = A, 2 = B). The chosen entry stays chosen.
+    ''' </summary>
+    Private Sub UpdateLocationCombo()
+        Dim Chosen As Integer = cboMeterLocation.ListIndex
+        cboMeterLocation.Clear()
+        cboMeterLocation.AddItem(txtLocationAName.Value)
+        cboMeterLocation.AddItem(txtLocationBName.Value)
+        cboMeterLocation.ListIndex = Chosen
     End Sub
 
 

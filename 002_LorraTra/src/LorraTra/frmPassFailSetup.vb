@@ -116,7 +116,7 @@ Partial Public Class frmPassFailSetup
 	''' MultiPage.Value is the zero-based page index, so RefRead is set the first time the second
 	''' page is shown. Nothing here sets it back to False.
 	''' </summary>
-	Private Sub mpgOptions_Change()
+	Private Sub mpgOptions_Change() Handles mpgOptions.Change
         If mpgOptions.Value = 1 And RefRead = False Then
             RefRead = True
         End If
@@ -125,13 +125,13 @@ Partial Public Class frmPassFailSetup
     ''' <summary>
     ''' The parameters are refilled for the chosen formula before the limit is recomputed from them.
     ''' </summary>
-    Private Sub optStandard1_Click()
+    Private Sub optStandard1_Click() Handles optStandard1.Click
         ChosenFormula1 = 0
         Call FillParameters(1, ChosenFormula1)
         Call LimitValRecalc(1)
     End Sub
 
-    Private Sub optCustom1_Click()
+    Private Sub optCustom1_Click() Handles optCustom1.Click
         ChosenFormula1 = 1
         Call FillParameters(1, ChosenFormula1)
         Call LimitValRecalc(1)
@@ -141,7 +141,7 @@ Partial Public Class frmPassFailSetup
     ''' A simple limit is typed in directly, so unlike the standard and custom handlers no limit
     ''' recalculation follows.
     ''' </summary>
-    Private Sub optSimpleLimit1_Click()
+    Private Sub optSimpleLimit1_Click() Handles optSimpleLimit1.Click
         ChosenFormula1 = 2
         Call FillParameters(1, ChosenFormula1)
     End Sub
@@ -149,19 +149,19 @@ Partial Public Class frmPassFailSetup
     ''' <summary>
     ''' These mirror the first-wavelength handlers for the second wavelength.
     ''' </summary>
-    Private Sub optStandard2_Click()
+    Private Sub optStandard2_Click() Handles optStandard2.Click
         ChosenFormula2 = 0
         Call FillParameters(2, ChosenFormula2)
         Call LimitValRecalc(2)
     End Sub
 
-    Private Sub optCustom2_Click()
+    Private Sub optCustom2_Click() Handles optCustom2.Click
         ChosenFormula2 = 1
         Call FillParameters(2, ChosenFormula2)
         Call LimitValRecalc(2)
     End Sub
 
-    Private Sub optSimpleLimit2_Click()
+    Private Sub optSimpleLimit2_Click() Handles optSimpleLimit2.Click
         ChosenFormula2 = 2
         Call FillParameters(2, ChosenFormula2)
     End Sub
@@ -169,13 +169,13 @@ Partial Public Class frmPassFailSetup
 	''' <summary>
 	''' Canceled is set before disposal, and Settings is not touched on this path.
 	''' </summary>
-	Private Sub cmdCancel_Click()
+	Private Sub cmdCancel_Click() Handles cmdCancel.Click
 		Canceled = True
 		Me.Dispose()
 	End Sub
 
 
-	Private Sub cmdOK_Click()
+	Private Sub cmdOK_Click() Handles cmdOK.Click
 		Canceled = False
 		' Any exception while parsing or storing is swallowed, and Me.Dispose is then not reached.
 		' The dialog stays open with Canceled already False and Settings possibly half written.
@@ -339,12 +339,12 @@ Partial Public Class frmPassFailSetup
 	''' <summary>
 	''' Each edit updates the field and recomputes that wavelength's limit at once.
 	''' </summary>
-	Private Sub txtConnectorLoss1_Change()
+	Private Sub txtConnectorLoss1_Change() Handles txtConnectorLoss1.Change
 		CL1 = DVal(txtConnectorLoss1.Value)
         Call LimitValRecalc(1)
 	End Sub
 
-	Private Sub txtConnectorLoss2_Change()
+	Private Sub txtConnectorLoss2_Change() Handles txtConnectorLoss2.Change
 		CL2 = DVal(txtConnectorLoss2.Value)
         Call LimitValRecalc(2)
 	End Sub
@@ -353,37 +353,37 @@ Partial Public Class frmPassFailSetup
 	''' The counts and the length affect the limit for both wavelengths, which is why this calls
 	''' RecalcPassFail rather than LimitValRecalc.
 	''' </summary>
-	Private Sub txtConnectors_Change()
+	Private Sub txtConnectors_Change() Handles txtConnectors.Change
 		ConnectorCount = Val(txtConnectors.Value)
         Call RecalcPassFail()
     End Sub
 
-    Private Sub txtCouplerRatio1_Change()
+    Private Sub txtCouplerRatio1_Change() Handles txtCouplerRatio1.Change
         CR1 = DVal(txtCouplerRatio1.Value)
         Call LimitValRecalc(1)
     End Sub
 
-    Private Sub txtCouplerRatio2_Change()
+    Private Sub txtCouplerRatio2_Change() Handles txtCouplerRatio2.Change
         CR2 = DVal(txtCouplerRatio2.Value)
         Call LimitValRecalc(2)
     End Sub
 
-    Private Sub txtDevices_Change()
+    Private Sub txtDevices_Change() Handles txtDevices.Change
         DeviceCount = Val(txtDevices.Value)
         Call RecalcPassFail()
     End Sub
 
-    Private Sub txtFibreAttenuation1_Change()
+    Private Sub txtFibreAttenuation1_Change() Handles txtFibreAttenuation1.Change
         FA1 = DVal(txtFibreAttenuation1.Value)
         Call LimitValRecalc(1)
     End Sub
 
-    Private Sub txtFibreAttenuation2_Change()
+    Private Sub txtFibreAttenuation2_Change() Handles txtFibreAttenuation2.Change
         FA2 = DVal(txtFibreAttenuation2.Value)
         Call LimitValRecalc(2)
     End Sub
 
-    Private Sub txtLength_Change()
+    Private Sub txtLength_Change() Handles txtLength.Change
         FibreLength = DVal(txtLength.Value)
         Call RecalcPassFail()
     End Sub
@@ -391,37 +391,93 @@ Partial Public Class frmPassFailSetup
     ''' <summary>
     ''' The return-loss value is only stored here and takes no part in the limit recalculation.
     ''' </summary>
-    Private Sub txtORLLoss1_Change()
+    Private Sub txtORLLoss1_Change() Handles txtORLLoss1.Change
         OL1 = DVal(txtORLLoss1.Value)
     End Sub
 
-    Private Sub txtORLLoss2_Change()
+    Private Sub txtORLLoss2_Change() Handles txtORLLoss2.Change
         OL2 = DVal(txtORLLoss2.Value)
     End Sub
 
-    Private Sub txtSpliceLoss1_Change()
+    Private Sub txtSpliceLoss1_Change() Handles txtSpliceLoss1.Change
         SL1 = DVal(txtSpliceLoss1.Value)
         Call LimitValRecalc(1)
     End Sub
 
-    Private Sub txtSpliceLoss2_Change()
+    Private Sub txtSpliceLoss2_Change() Handles txtSpliceLoss2.Change
         SL2 = DVal(txtSpliceLoss2.Value)
         Call LimitValRecalc(2)
     End Sub
 
-    Private Sub txtSplices_Change()
+    Private Sub txtSplices_Change() Handles txtSplices.Change
         SpliceCount = Val(txtSplices.Value)
         Call RecalcPassFail()
     End Sub
 
-    Private Sub txtUncertainty1_Change()
+    Private Sub txtUncertainty1_Change() Handles txtUncertainty1.Change
         UA1 = DVal(txtUncertainty1.Value)
         Call LimitValRecalc(1)
     End Sub
 
-    Private Sub txtUncertainty2_Change()
+    Private Sub txtUncertainty2_Change() Handles txtUncertainty2.Change
         UA2 = DVal(txtUncertainty2.Value)
         Call LimitValRecalc(2)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the boxes of wavelength intPos (1 or 2) for the chosen formula: 0 the typical values
+    ''' for that wavelength's fibre mode (850 and 1300 nm are multimode), 1 the custom values stored
+    ''' in Settings, 2 the stored simple limits. Each box that changes raises its Change handler,
+    ''' which stores the value again and recalculates the limit.
+    ''' </summary>
+    Private Sub FillParameters(ByVal intPos As Integer, ByVal formula As Integer)
+        Dim Lambda As Integer = If(intPos = 1, Lambda1, Lambda2)
+        Dim FibreMode As String = If(Lambda = 850 Or Lambda = 1300, "MM", "SM")
+        Dim Stored As LossTestingSettings.WavelengthSettings = If(intPos = 1, Settings.Wavelength1, Settings.Wavelength2)
+        If intPos = 1 Then
+            FibreMode1 = FibreMode
+            Select Case formula
+                Case 0
+                    GetStandardValues(FibreMode, Lambda, FA1, SL1, CR1, CL1, UA1, OL1)
+                Case 1
+                    FA1 = DVal(Stored.FA) : SL1 = DVal(Stored.SL) : CL1 = DVal(Stored.CL)
+                    CR1 = DVal(Stored.CR) : UA1 = DVal(Stored.UA) : OL1 = DVal(Stored.OL)
+                Case Else
+                    txtLimitValue1.Value = Stored.SimpleLimit
+                    txtORLLoss1.Value = Stored.SimpleLimitR
+                    Exit Sub
+            End Select
+            txtFibreAttenuation1.Value = FA1 : txtSpliceLoss1.Value = SL1 : txtConnectorLoss1.Value = CL1
+            txtCouplerRatio1.Value = CR1 : txtUncertainty1.Value = UA1 : txtORLLoss1.Value = OL1
+        Else
+            FibreMode2 = FibreMode
+            Select Case formula
+                Case 0
+                    GetStandardValues(FibreMode, Lambda, FA2, SL2, CR2, CL2, UA2, OL2)
+                Case 1
+                    FA2 = DVal(Stored.FA) : SL2 = DVal(Stored.SL) : CL2 = DVal(Stored.CL)
+                    CR2 = DVal(Stored.CR) : UA2 = DVal(Stored.UA) : OL2 = DVal(Stored.OL)
+                Case Else
+                    txtLimitValue2.Value = Stored.SimpleLimit
+                    txtORLLoss2.Value = Stored.SimpleLimitR
+                    Exit Sub
+            End Select
+            txtFibreAttenuation2.Value = FA2 : txtSpliceLoss2.Value = SL2 : txtConnectorLoss2.Value = CL2
+            txtCouplerRatio2.Value = CR2 : txtUncertainty2.Value = UA2 : txtORLLoss2.Value = OL2
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The loss limit of wavelength intPos, shown in its pass/fail label: the length in metres
+    ''' / 1000 times the attenuation per km, plus each count times its loss (devices take the
+    ''' coupler-ratio box), plus the uncertainty. Return loss takes no part.
+    ''' </summary>
+    Private Sub LimitValRecalc(ByVal intPos As Integer)
+        If intPos = 1 Then
+            lblPassFail1.Caption = Format(FibreLength / 1000 * FA1 + SpliceCount * SL1 + ConnectorCount * CL1 + DeviceCount * CR1 + UA1, "0.00")
+        Else
+            lblPassFail2.Caption = Format(FibreLength / 1000 * FA2 + SpliceCount * SL2 + ConnectorCount * CL2 + DeviceCount * CR2 + UA2, "0.00")
+        End If
     End Sub
 
     ''' <summary>

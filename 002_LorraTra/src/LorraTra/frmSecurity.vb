@@ -15,7 +15,7 @@ Public Class frmSecurity
     Public strPass As String
     Public frmPrefs As frmKitsPrefs
 
-    Private Sub cmdOK_Click()
+    Private Sub cmdOK_Click() Handles cmdOK.Click
         ' When unlocked, the typed text becomes the new password and locks the settings; otherwise
         ' only an exact match unlocks them, and a wrong entry leaves them locked.
         If bEnabled Then
@@ -33,7 +33,7 @@ Public Class frmSecurity
         Application.Run("DestroyForm", ModNum, , , , , , , , , , , , , , , , , , , , , , , , , , , , )
     End Sub
 
-    Private Sub frmThis_Layout()
+    Private Sub frmThis_Layout() Handles frmThis.Layout
         If bEnabled = True Then
             frmThis.Caption = "Set Password"
         Else

@@ -1,4 +1,4 @@
-Imports Interop
+Imports MSForms = Microsoft.Vbe.Interop.Forms
 
 Namespace TorreLin
 ''' <summary>
@@ -94,6 +94,14 @@ Public Class frmKitsPrefs
         frmAskPass.frmPrefs = Me
         frmAskPass.Show()
     End Sub
+    ''' <summary>
+    ''' Called by the password form: the stored password is kept, and the box is ticked unless
+    ''' manual entry was unlocked.
+    ''' </summary>
+    Public Sub SetSecurity(ByVal bEnabled As Boolean, ByVal strPass As String)
+        oSettings.ManualEntryPassword = strPass
+        chkAllowManualEntry.Value = Not bEnabled
+    End Sub
     Private Sub ConnectHandler()
 
         Try
@@ -163,7 +171,7 @@ Public Class frmKitsPrefs
         Call ConnectHandler()
         Application.Run("ShowForm", ModNum)
     End Sub
-    Public Sub New(app As Excel.Application)
+    Public Sub New(app As Microsoft.Office.Interop.Excel.Application)
         Application = app
         ' The form itself lives in the workbook. ModNum 4 is passed to NewForm, ShowForm and
         ' DestroyForm alike, so all three act on the same form.

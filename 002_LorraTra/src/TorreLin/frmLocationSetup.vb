@@ -30,24 +30,24 @@ Partial Public Class frmLocationSetup
     Public UseReference As Boolean
     Public UseORLReading As Boolean
 
-    Private mpgSections As Interop.MSForms.MultiPage
-	Private Frame1 As Interop.MSForms.Frame
-	Private Label33 As Interop.MSForms.Label
-	Private Label32 As Interop.MSForms.Label
-	Private Label24 As Interop.MSForms.Label
-	Private Label25 As Interop.MSForms.Label
+    Private mpgSections As Microsoft.Vbe.Interop.Forms.MultiPage
+	Private Frame1 As Microsoft.Vbe.Interop.Forms.Frame
+	Private Label33 As Microsoft.Vbe.Interop.Forms.Label
+	Private Label32 As Microsoft.Vbe.Interop.Forms.Label
+	Private Label24 As Microsoft.Vbe.Interop.Forms.Label
+	Private Label25 As Microsoft.Vbe.Interop.Forms.Label
 
-    Private WithEvents frmThis As Interop.MSForms.UserForm
+    Private WithEvents frmThis As Microsoft.Vbe.Interop.Forms.UserForm
 
-    Private WithEvents cmdOK As Interop.MSForms.CommandButton
-    Private WithEvents cmdApply As Interop.MSForms.CommandButton
-    Private WithEvents cmdCancel As Interop.MSForms.CommandButton
+    Private WithEvents cmdOK As Microsoft.Vbe.Interop.Forms.CommandButton
+    Private WithEvents cmdApply As Microsoft.Vbe.Interop.Forms.CommandButton
+    Private WithEvents cmdCancel As Microsoft.Vbe.Interop.Forms.CommandButton
 
-    Private WithEvents txtLocationAName As Interop.MSForms.TextBox
-    Private WithEvents txtLocationBName As Interop.MSForms.TextBox
-    Private WithEvents txtNoFibres As Interop.MSForms.TextBox
+    Private WithEvents txtLocationAName As Microsoft.Vbe.Interop.Forms.TextBox
+    Private WithEvents txtLocationBName As Microsoft.Vbe.Interop.Forms.TextBox
+    Private WithEvents txtNoFibres As Microsoft.Vbe.Interop.Forms.TextBox
 
-    Private WithEvents cboMeterLocation As Interop.MSForms.ComboBox
+    Private WithEvents cboMeterLocation As Microsoft.Vbe.Interop.Forms.ComboBox
     Private Function ValidateRefLogic() As Boolean
         Dim Combination As Integer
         ' Both flags are reset first so values from an earlier call never survive a failed or
@@ -162,6 +162,18 @@ Partial Public Class frmLocationSetup
 		Catch ex As Exception
 		End Try
 	End Sub
+
+	''' <summary>
+	''' Refills the meter-location list with the two terminal names, A first, so that ListIndex + 1
+	''' is the connected meter (1 = A, 2 = B). The chosen entry stays chosen.
+	''' </summary>
+	Private Sub UpdateLocationCombo()
+		Dim Chosen As Integer = cboMeterLocation.ListIndex
+		cboMeterLocation.Clear()
+		cboMeterLocation.AddItem(txtLocationAName.Value)
+		cboMeterLocation.AddItem(txtLocationBName.Value)
+		cboMeterLocation.ListIndex = Chosen
+	End Sub
 	
 	Private Sub ConnectHandler()
 		Dim i As Integer
@@ -196,7 +208,7 @@ Partial Public Class frmLocationSetup
 		ConnectHandler()
 		General.Application.Run("ShowForm", ModNum)
 	End Sub
-    Public Sub New(ByVal app As Excel.Application)
+    Public Sub New(ByVal app As Microsoft.Office.Interop.Excel.Application)
         MyBase.New()
         ' Every later Run call goes through this shared Application, so it must be set before
         ' NewForm.

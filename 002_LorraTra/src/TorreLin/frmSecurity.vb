@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports VB = Microsoft.VisualBasic
-Imports Interop
+Imports MSForms = Microsoft.Vbe.Interop.Forms
 Namespace TorreLin
 Public Class frmSecurity
 	
@@ -72,7 +72,7 @@ Public Class frmSecurity
 		General.Application.Run("ShowForm", ModNum)
     End Sub
 
-    Public Sub New(ByVal app As Excel.Application)
+    Public Sub New(ByVal app As Microsoft.Office.Interop.Excel.Application)
         MyBase.New()
         General.Application = app
         frmThis = General.Application.Run("NewForm", ModNum)

@@ -12,25 +12,25 @@ Namespace TorreLin
         Implements IDisposable
 'Form code begins here
 
-        Private WithEvents frmThis As Interop.MSForms.UserForm
-        Private WithEvents cmdOK As Interop.MSForms.CommandButton
-        Private WithEvents cmdApply As Interop.MSForms.CommandButton
-        Private WithEvents cmdCancel As Interop.MSForms.CommandButton
-        Private WithEvents chkRefManual As Interop.MSForms.CheckBox
-        Private WithEvents chkEnableHoldForm As Interop.MSForms.CheckBox
-        Private WithEvents chkLossTestAtoB As Interop.MSForms.CheckBox
-        Private WithEvents chkLossTestBtoA As Interop.MSForms.CheckBox
-        Private WithEvents chkORLTestAtA As Interop.MSForms.CheckBox
-        Private WithEvents chkORLTestAtB As Interop.MSForms.CheckBox
-        Private WithEvents chkKeepSourceOn As Interop.MSForms.CheckBox
-        Private WithEvents optRefLocal As Interop.MSForms.OptionButton
-        Private WithEvents optRefRemote As Interop.MSForms.OptionButton
-        Private WithEvents optDualWavelength As Interop.MSForms.OptionButton
-        Private WithEvents optSingleWavelength1st As Interop.MSForms.OptionButton
-        Private WithEvents optSingleWavelength2nd As Interop.MSForms.OptionButton
-        Private WithEvents cboWavelength1 As Interop.MSForms.ComboBox
-        Private WithEvents cboWavelength2 As Interop.MSForms.ComboBox
-        Private WithEvents mpgSections As Interop.MSForms.MultiPage
+        Private WithEvents frmThis As Microsoft.Vbe.Interop.Forms.UserForm
+        Private WithEvents cmdOK As Microsoft.Vbe.Interop.Forms.CommandButton
+        Private WithEvents cmdApply As Microsoft.Vbe.Interop.Forms.CommandButton
+        Private WithEvents cmdCancel As Microsoft.Vbe.Interop.Forms.CommandButton
+        Private WithEvents chkRefManual As Microsoft.Vbe.Interop.Forms.CheckBox
+        Private WithEvents chkEnableHoldForm As Microsoft.Vbe.Interop.Forms.CheckBox
+        Private WithEvents chkLossTestAtoB As Microsoft.Vbe.Interop.Forms.CheckBox
+        Private WithEvents chkLossTestBtoA As Microsoft.Vbe.Interop.Forms.CheckBox
+        Private WithEvents chkORLTestAtA As Microsoft.Vbe.Interop.Forms.CheckBox
+        Private WithEvents chkORLTestAtB As Microsoft.Vbe.Interop.Forms.CheckBox
+        Private WithEvents chkKeepSourceOn As Microsoft.Vbe.Interop.Forms.CheckBox
+        Private WithEvents optRefLocal As Microsoft.Vbe.Interop.Forms.OptionButton
+        Private WithEvents optRefRemote As Microsoft.Vbe.Interop.Forms.OptionButton
+        Private WithEvents optDualWavelength As Microsoft.Vbe.Interop.Forms.OptionButton
+        Private WithEvents optSingleWavelength1st As Microsoft.Vbe.Interop.Forms.OptionButton
+        Private WithEvents optSingleWavelength2nd As Microsoft.Vbe.Interop.Forms.OptionButton
+        Private WithEvents cboWavelength1 As Microsoft.Vbe.Interop.Forms.ComboBox
+        Private WithEvents cboWavelength2 As Microsoft.Vbe.Interop.Forms.ComboBox
+        Private WithEvents mpgSections As Microsoft.Vbe.Interop.Forms.MultiPage
 
         ''' <summary>
         ''' Every host macro call for this form passes this number, so NewForm, ShowForm,
@@ -75,16 +75,16 @@ Namespace TorreLin
         Private FibreMode2 As String
 
 'Private objects for controls referenced dynamically
-        Private Frame2 As Interop.MSForms.Frame
-        Private Frame3 As Interop.MSForms.Frame
-        Private Frame4 As Interop.MSForms.Frame
-        Private Frame5 As Interop.MSForms.Frame
-        Private Frame6 As Interop.MSForms.Frame
-        Private Label1 As Interop.MSForms.Label
-        Private Label2 As Interop.MSForms.Label
-        Private Label33 As Interop.MSForms.Label
-        Private Label34 As Interop.MSForms.Label
-        Private lblDualLambda As Interop.MSForms.Label
+        Private Frame2 As Microsoft.Vbe.Interop.Forms.Frame
+        Private Frame3 As Microsoft.Vbe.Interop.Forms.Frame
+        Private Frame4 As Microsoft.Vbe.Interop.Forms.Frame
+        Private Frame5 As Microsoft.Vbe.Interop.Forms.Frame
+        Private Frame6 As Microsoft.Vbe.Interop.Forms.Frame
+        Private Label1 As Microsoft.Vbe.Interop.Forms.Label
+        Private Label2 As Microsoft.Vbe.Interop.Forms.Label
+        Private Label33 As Microsoft.Vbe.Interop.Forms.Label
+        Private Label34 As Microsoft.Vbe.Interop.Forms.Label
+        Private lblDualLambda As Microsoft.Vbe.Interop.Forms.Label
 
 
         ''' <summary>
@@ -467,7 +467,7 @@ Namespace TorreLin
 #Region " Disposable Support "
         ' Do not change or add Overridable to these methods.
         ' Put cleanup code in Dispose(ByVal disposing As Boolean).
-        Public Sub New(ByVal app As Excel.Application)
+        Public Sub New(ByVal app As Microsoft.Office.Interop.Excel.Application)
             ' Set before NewForm, because that call goes through it.
             General.Application = app
 

@@ -1,6 +1,6 @@
 Imports Microsoft.Office.Interop.Excel
 Imports Microsoft.Win32
-Imports MSForms = Interop.MSForms
+Imports MSForms = Microsoft.Vbe.Interop.Forms
 Namespace WelsaNix
 Public Class frmKitsPrefs
   Implements IDisposable
@@ -107,6 +107,15 @@ Public Class frmKitsPrefs
     frmAskPass.bEnabled = CType(chkAllowManualEntry.Value, Boolean)
     frmAskPass.frmPrefs = Me
     frmAskPass.Show()
+  End Sub
+
+  ''' <summary>
+  ''' Called by the password form: the stored password is kept, and the box is ticked unless
+  ''' manual entry was unlocked.
+  ''' </summary>
+  Public Sub SetSecurity(ByVal bEnabled As Boolean, ByVal strPass As String)
+    oSettings.ManualEntryPassword = strPass
+    chkAllowManualEntry.Value = Not bEnabled
   End Sub
 
   ''' <summary>

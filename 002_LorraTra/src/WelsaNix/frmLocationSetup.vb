@@ -1,16 +1,15 @@
-Imports Microsoft.Office.Interop.Excel
-Imports Interop.MSForms
+Imports Microsoft.Vbe.Interop.Forms
 Namespace WelsaNix
 Partial Public Class frmLocationSetup
     Implements IDisposable
-    Private WithEvents frmThis As Interop.MSForms.UserForm
-    Private WithEvents cboMeterLocation As Interop.MSForms.ComboBox
-    Private WithEvents txtLocationAName As Interop.MSForms.TextBox
-    Private WithEvents cmdCancel As Interop.MSForms.CommandButton
-    Private WithEvents cmdApply As Interop.MSForms.CommandButton
-    Private WithEvents cmdOK As Interop.MSForms.CommandButton
-    Private WithEvents txtNoFibres As Interop.MSForms.TextBox
-    Private WithEvents txtLocationBName As Interop.MSForms.TextBox
+    Private WithEvents frmThis As Microsoft.Vbe.Interop.Forms.UserForm
+    Private WithEvents cboMeterLocation As Microsoft.Vbe.Interop.Forms.ComboBox
+    Private WithEvents txtLocationAName As Microsoft.Vbe.Interop.Forms.TextBox
+    Private WithEvents cmdCancel As Microsoft.Vbe.Interop.Forms.CommandButton
+    Private WithEvents cmdApply As Microsoft.Vbe.Interop.Forms.CommandButton
+    Private WithEvents cmdOK As Microsoft.Vbe.Interop.Forms.CommandButton
+    Private WithEvents txtNoFibres As Microsoft.Vbe.Interop.Forms.TextBox
+    Private WithEvents txtLocationBName As Microsoft.Vbe.Interop.Forms.TextBox
 
     Private Const ModNum As Integer = 11
 
@@ -33,12 +32,12 @@ Partial Public Class frmLocationSetup
     Public UseReference As Boolean
     Public UseORLReading As Boolean
 
-    Private mpgSections As Interop.MSForms.MultiPage
-    Private Frame1 As Interop.MSForms.Frame
-    Private Label33 As Interop.MSForms.Label
-    Private Label32 As Interop.MSForms.Label
-    Private Label24 As Interop.MSForms.Label
-    Private Label25 As Interop.MSForms.Label
+    Private mpgSections As Microsoft.Vbe.Interop.Forms.MultiPage
+    Private Frame1 As Microsoft.Vbe.Interop.Forms.Frame
+    Private Label33 As Microsoft.Vbe.Interop.Forms.Label
+    Private Label32 As Microsoft.Vbe.Interop.Forms.Label
+    Private Label24 As Microsoft.Vbe.Interop.Forms.Label
+    Private Label25 As Microsoft.Vbe.Interop.Forms.Label
 
     ''' <summary>
     ''' Returns True only when the meter's readings give a loss result, a reference, or both. It
@@ -145,6 +144,18 @@ Partial Public Class frmLocationSetup
             UpdateLocationCombo()
         Catch ex As Exception
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Refills the meter-location list with the two terminal names, A first, so that ListIndex + 1
+    ''' is the connected meter (1 = A, 2 = B). The chosen entry stays chosen.
+    ''' </summary>
+    Private Sub UpdateLocationCombo()
+        Dim Chosen As Integer = cboMeterLocation.ListIndex
+        cboMeterLocation.Clear()
+        cboMeterLocation.AddItem(txtLocationAName.Value)
+        cboMeterLocation.AddItem(txtLocationBName.Value)
+        cboMeterLocation.ListIndex = Chosen
     End Sub
 
     Private Sub ConnectHandler()

@@ -388,6 +388,62 @@ Partial Public Class frmPassFailSetup
 		
 	End Sub
 	
+    ''' <summary>
+    ''' Fills the boxes of wavelength intPos (1 or 2) for the chosen formula: 0 the typical values
+    ''' for that wavelength's fibre mode (850 and 1300 nm are multimode), 1 the custom values stored
+    ''' in Settings, 2 the stored simple limits. Each box that changes raises its Change handler,
+    ''' which stores the value again and recalculates the limit.
+    ''' </summary>
+    Private Sub FillParameters(ByVal intPos As Integer, ByVal formula As Integer)
+        Dim Lambda As Integer = If(intPos = 1, Lambda1, Lambda2)
+        Dim FibreMode As String = If(Lambda = 850 Or Lambda = 1300, "MM", "SM")
+        Dim Stored As LossTestingSettings.WavelengthSettings = If(intPos = 1, Settings.Wavelength1, Settings.Wavelength2)
+        If intPos = 1 Then
+            FibreMode1 = FibreMode
+            Select Case formula
+                Case 0
+                    GetStandardValues(FibreMode, Lambda, FA1, SL1, CR1, CL1, UA1, OL1)
+                Case 1
+                    FA1 = DVal(Stored.FA) : SL1 = DVal(Stored.SL) : CL1 = DVal(Stored.CL)
+                    CR1 = DVal(Stored.CR) : UA1 = DVal(Stored.UA) : OL1 = DVal(Stored.OL)
+                Case Else
+                    txtLimitValue1.Value = Stored.SimpleLimit
+                    txtORLLoss1.Value = Stored.SimpleLimitR
+                    Exit Sub
+            End Select
+            txtFibreAttenuation1.Value = FA1 : txtSpliceLoss1.Value = SL1 : txtConnectorLoss1.Value = CL1
+            txtCouplerRatio1.Value = CR1 : txtUncertainty1.Value = UA1 : txtORLLoss1.Value = OL1
+        Else
+            FibreMode2 = FibreMode
+            Select Case formula
+                Case 0
+                    GetStandardValues(FibreMode, Lambda, FA2, SL2, CR2, CL2, UA2, OL2)
+                Case 1
+                    FA2 = DVal(Stored.FA) : SL2 = DVal(Stored.SL) : CL2 = DVal(Stored.CL)
+                    CR2 = DVal(Stored.CR) : UA2 = DVal(Stored.UA) : OL2 = DVal(Stored.OL)
+                Case Else
+                    txtLimitValue2.Value = Stored.SimpleLimit
+                    txtORLLoss2.Value = Stored.SimpleLimitR
+                    Exit Sub
+            End Select
+            txtFibreAttenuation2.Value = FA2 : txtSpliceLoss2.Value = SL2 : txtConnectorLoss2.Value = CL2
+            txtCouplerRatio2.Value = CR2 : txtUncertainty2.Value = UA2 : txtORLLoss2.Value = OL2
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The loss limit of wavelength intPos, shown in its pass/fail label: the length in metres
+    ''' / 1000 times the attenuation per km, plus each count times its loss (devices take the
+    ''' coupler-ratio box), plus the uncertainty. Return loss takes no part.
+    ''' </summary>
+    Private Sub LimitValRecalc(ByVal intPos As Integer)
+        If intPos = 1 Then
+            lblPassFail1.Caption = Format(FibreLength / 1000 * FA1 + SpliceCount * SL1 + ConnectorCount * CL1 + DeviceCount * CR1 + UA1, "0.00")
+        Else
+            lblPassFail2.Caption = Format(FibreLength / 1000 * FA2 + SpliceCount * SL2 + ConnectorCount * CL2 + DeviceCount * CR2 + UA2, "0.00")
+        End If
+    End Sub
+
 	''' <summary>
 	''' Length and counts affect both wavelengths, so both are refilled and recalculated. Parameters
 	''' are filled before the limit is recomputed. A simple limit (2) is not recalculated.

@@ -3,11 +3,11 @@ Imports EXA = Microsoft.Office.Interop.Excel
 Namespace WelsaNix
 Public Class frmSecurity
 
-    Private WithEvents cmdPassword As Interop.MSForms.TextBox
+    Private WithEvents cmdPassword As Microsoft.Vbe.Interop.Forms.TextBox
 
-    Private WithEvents frmThis As Interop.MSForms.UserForm
+    Private WithEvents frmThis As Microsoft.Vbe.Interop.Forms.UserForm
 
-    Private WithEvents cmdOK As Interop.MSForms.CommandButton
+    Private WithEvents cmdOK As Microsoft.Vbe.Interop.Forms.CommandButton
 
     ''' <summary>
     ''' Passed to every host macro to select this form.

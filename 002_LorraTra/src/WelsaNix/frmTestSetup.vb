@@ -1,4 +1,4 @@
-Imports Interop
+Imports MSForms = Microsoft.Vbe.Interop.Forms
 
 Namespace WelsaNix
 ''' <summary>
