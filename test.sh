@@ -6,6 +6,7 @@ dotnet build LorraTra.sln
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 status=0
 for tests in tests/Interop.Tests/bin/Debug/net48/Interop.Tests.dll tests/LorraTra.Tests/bin/Debug/net48/LorraTra.Tests.dll; do
-  xvfb-run -a mono "$runner" "$tests" -noshadow || status=1
+  # openbox is the window manager: it makes a shown form the active one, as a desktop does.
+  xvfb-run -a sh -c 'openbox >/dev/null 2>&1 & sleep 1; exec mono "$0" "$1" -noshadow' "$runner" "$tests" || status=1
 done
 exit $status

@@ -39,8 +39,7 @@ Partial Public Class frmReference
     ''' </summary>
     Private Class WavelengthItem
         ''' <summary>
-        ''' This is the position returned by Items.Add, and matching against SelectedIndex relies on
-        ''' it.
+        ''' This is the position in the sorted list, and matching against SelectedIndex relies on it.
         ''' </summary>
         Public Index As Integer
         Public Lambda As Integer
@@ -103,9 +102,12 @@ Partial Public Class frmReference
             End With
             colWavelengths.Add(item)
         End If
+        ' Items.Add returns the position before the list is sorted, so each is read again.
+        For Each item As WavelengthItem In colWavelengths
+            item.Index = Me.domLambda.Items.IndexOf(item.Lambda.ToString & " nm")
+        Next
         'Show lowest wavelength as selected
         Me.domLambda.SelectedIndex = nIndex
-        Me.txtReading.Text = Reading1
     End Sub
 
     ''' <summary>
