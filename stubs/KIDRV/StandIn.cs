@@ -23,10 +23,10 @@ namespace KIDRV.StandIn
 
 		internal static int WavelengthIndex;
 		internal static int Modulation;
-		internal static readonly List<MemoryEntry> Memory = new List<MemoryEntry>();
+		public static readonly List<MemoryEntry> Memory = new List<MemoryEntry>();
 	}
 
-	internal sealed class MemoryEntry
+	public sealed class MemoryEntry
 	{
 		public double Wavelength;
 		public double Reading;
