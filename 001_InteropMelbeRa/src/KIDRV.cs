@@ -295,8 +295,7 @@ namespace Interop.MelbeRa
 	}
 
 	/// <summary>
-	/// These delegates are hidden and not visible to COM. They exist only for the managed event
-	/// wrapper.
+	/// These delegates are not visible to COM. They exist only for the managed event wrapper.
 	/// </summary>
 	[ComVisible(false)]
 	public delegate void _KIMeterEvents_NewATDataEventHandler([In][MarshalAs(UnmanagedType.IDispatch)] object AtObj, [In] int ErrorState);

@@ -95,7 +95,7 @@ Partial Public Class frmReference
                 .Index = Me.domLambda.Items.Add(Lambda2.ToString & " nm")
                 .Lambda = Lambda2
                 .Reading = Reading2
-                ' The list is sorted, so the smaller returned position marks the item shown first.
+                ' The list is sorted, so position 0, the first one returned, is the item shown first.
                 If .Index < nIndex Then
                     nIndex = .Index
                 End If
