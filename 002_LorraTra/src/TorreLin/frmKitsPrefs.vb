@@ -38,13 +38,13 @@ Public Class frmKitsPrefs
     Private Label3 As MSForms.Label
     Private Label4 As MSForms.Label
 
-    Private Sub cmdCancel_Click()
+    Private Sub cmdCancel_Click() Handles cmdCancel.Click
         ' Drops this side's reference before the workbook destroys the form. Canceled and
         ' oSettings are left unchanged.
         frmThis = Nothing
         Application.Run("DestroyForm", ModNum)
     End Sub
-    Private Sub cmdOK_Click()
+    Private Sub cmdOK_Click() Handles cmdOK.Click
         Try
             With oSettings
                 ' ListIndex is zero-based, so the first port in the list is stored as 1, and
@@ -80,17 +80,21 @@ Public Class frmKitsPrefs
         ByVal Button As Short, _
         ByVal Shift As Short, _
         ByVal X As Single, _
-        ByVal Y As Single)
+        ByVal Y As Single) Handles chkAllowManualEntry.MouseUp
 
-        ' Mouse and key release both hand the checkbox's current state and this form to the
-        ' password dialog, so toggling by either means asks for the password.
+        ' Mouse and key release both hand the checkbox's current state, the stored password and
+        ' this form to a new password dialog, so toggling by either means asks for the password.
+        frmAskPass = New frmSecurity(General.Application)
         frmAskPass.bEnabled = chkAllowManualEntry.Value
+        frmAskPass.strPass = oSettings.ManualEntryPassword
         frmAskPass.frmPrefs = Me
         frmAskPass.Show()
 
     End Sub
-    Private Sub chkAllowManualEntry_KeyUp(ByVal KeyCode As MSForms.ReturnInteger, ByVal Shift As Short)
+    Private Sub chkAllowManualEntry_KeyUp(ByVal KeyCode As MSForms.ReturnInteger, ByVal Shift As Short) Handles chkAllowManualEntry.KeyUp
+        frmAskPass = New frmSecurity(General.Application)
         frmAskPass.bEnabled = chkAllowManualEntry.Value
+        frmAskPass.strPass = oSettings.ManualEntryPassword
         frmAskPass.frmPrefs = Me
         frmAskPass.Show()
     End Sub

@@ -117,7 +117,7 @@ Partial Public Class frmLocationSetup
             If UseLossReading Or UseReference Then ValidateRefLogic = True
         End If
     End Function
-    Private Sub cmdApply_Click()
+    Private Sub cmdApply_Click() Handles cmdApply.Click
         TerminalAName = txtLocationAName.Value
         TerminalBName = txtLocationBName.Value
         ' Val reads leading digits only, so "12abc" gives 12 and empty or non-numeric text gives
@@ -134,29 +134,29 @@ Partial Public Class frmLocationSetup
         End If
         Canceled = False
     End Sub
-    Private Sub cmdCancel_Click()
+    Private Sub cmdCancel_Click() Handles cmdCancel.Click
         ' The form reference is dropped before the workbook destroys the form for ModNum.
         frmThis = Nothing
         General.Application.Run("DestroyForm", ModNum)
     End Sub
-    Private Sub cmdOK_Click()
+    Private Sub cmdOK_Click() Handles cmdOK.Click
         ' OK applies first and closes only if Canceled is still False afterwards.
         cmdApply_Click()
         If Canceled Then Exit Sub
         frmThis = Nothing
         General.Application.Run("DestroyForm", ModNum)
     End Sub
-	Private Sub txtNoFibres_Change()
+	Private Sub txtNoFibres_Change() Handles txtNoFibres.Change
 		FibreCount = Val(txtNoFibres.Value)
 	End Sub
-	Private Sub txtLocationAName_Change()
+	Private Sub txtLocationAName_Change() Handles txtLocationAName.Change
 		' Errors while updating the combo are ignored so typing in the box never raises.
 		Try
 			UpdateLocationCombo()
 		Catch ex As Exception
 		End Try
 	End Sub
-	Private Sub txtLocationBName_Change()
+	Private Sub txtLocationBName_Change() Handles txtLocationBName.Change
 		Try
 			UpdateLocationCombo()
 		Catch ex As Exception

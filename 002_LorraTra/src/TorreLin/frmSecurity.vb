@@ -18,7 +18,7 @@ Public Class frmSecurity
 	
 	Public frmPrefs As frmKitsPrefs
 	
-	Private Sub cmdOK_Click()
+	Private Sub cmdOK_Click() Handles cmdOK.Click
 		If bEnabled Then
 			strPass = cmdPassword.Value
 			bEnabled = False
@@ -37,7 +37,7 @@ Public Class frmSecurity
 		
     End Sub
 
-    Private Sub frmThis_Layout()
+    Private Sub frmThis_Layout() Handles frmThis.Layout
         If bEnabled Then
             frmThis.Caption = "Set Password"
         Else

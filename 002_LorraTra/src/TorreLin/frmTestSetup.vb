@@ -277,23 +277,23 @@ Namespace TorreLin
 
         End Function
 
-        Private Sub chkLossTestAtoB_Click()
+        Private Sub chkLossTestAtoB_Click() Handles chkLossTestAtoB.Click
             ' Rerun on every toggle so TestDirection tracks the boxes. The return value is ignored
             ' here and only checked on Apply.
             RevalDirections()
         End Sub
-        Private Sub chkLossTestBtoA_Click()
+        Private Sub chkLossTestBtoA_Click() Handles chkLossTestBtoA.Click
             RevalDirections()
         End Sub
-        Private Sub chkORLTestAtA_Click()
+        Private Sub chkORLTestAtA_Click() Handles chkORLTestAtA.Click
             RevalDirections()
         End Sub
-        Private Sub chkORLTestAtB_Click()
+        Private Sub chkORLTestAtB_Click() Handles chkORLTestAtB.Click
             RevalDirections()
         End Sub
 
 
-        Private Sub chkRefManual_Click()
+        Private Sub chkRefManual_Click() Handles chkRefManual.Click
         'Usability issue - reference location manually set or not?
             If chkRefManual.Value <> False Then
                 ' With a manual reference, cmdApply ignores these options and stores 0.
@@ -306,7 +306,7 @@ Namespace TorreLin
         End Sub
 
 
-        Private Sub cmdApply_Click()
+        Private Sub cmdApply_Click() Handles cmdApply.Click
 'Apply all settings from this form
 'Save all changes before exiting
 'This is the location where data entry validation should occur
@@ -374,12 +374,12 @@ Namespace TorreLin
         End Sub
 
 
-        Private Sub cmdCancel_Click()
+        Private Sub cmdCancel_Click() Handles cmdCancel.Click
             ' Closes without applying, so the public fields keep whatever they last held.
             Dispose()
         End Sub
 
-        Private Sub cmdOK_Click()
+        Private Sub cmdOK_Click() Handles cmdOK.Click
             ' Applies first so the public fields hold the chosen values before the form is
             ' destroyed.
             Call cmdApply_Click()

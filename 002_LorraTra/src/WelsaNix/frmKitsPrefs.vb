@@ -39,14 +39,14 @@ Public Class frmKitsPrefs
   Private WithEvents cmdCancel As MSForms.CommandButton
   Private WithEvents cmdFindPort As MSForms.CommandButton
 
-  Private Sub cmdCancel_Click()
+  Private Sub cmdCancel_Click() Handles cmdCancel.Click
     ' Setting a WithEvents field to Nothing detaches its handlers before the host destroys the
     ' form.
     frmThis = Nothing
     General.Application.Run("DestroyForm", ModNum)
   End Sub
 
-  Private Sub cmdOK_Click()
+  Private Sub cmdOK_Click() Handles cmdOK.Click
     Try
       'populate prefrences instance with current values
       With oSettings
@@ -94,17 +94,22 @@ Public Class frmKitsPrefs
 
 
   ''' <summary>
-  ''' A mouse toggle and a keyboard toggle both ask for the password. bEnabled carries the box's new
-  ''' state, and frmPrefs lets the password form reach back to this dialog.
+  ''' A mouse toggle and a keyboard toggle both ask for the password on a new password form.
+  ''' bEnabled carries the box's new state, strPass the stored password, and frmPrefs lets the
+  ''' password form reach back to this dialog.
   ''' </summary>
-  Private Sub chkAllowManualEntry_MouseUp(ByVal Button As Short, ByVal Shift As Short, ByVal X As Single, ByVal Y As Single)
+  Private Sub chkAllowManualEntry_MouseUp(ByVal Button As Short, ByVal Shift As Short, ByVal X As Single, ByVal Y As Single) Handles chkAllowManualEntry.MouseUp
+    frmAskPass = New frmSecurity(General.Application)
     frmAskPass.bEnabled = CType(chkAllowManualEntry.Value, Boolean)
+    frmAskPass.strPass = oSettings.ManualEntryPassword
     frmAskPass.frmPrefs = Me
     frmAskPass.Show()
   End Sub
 
-  Private Sub chkAllowManualEntry_KeyUp(ByVal KeyCode As MSForms.ReturnInteger, ByVal Shift As Short)
+  Private Sub chkAllowManualEntry_KeyUp(ByVal KeyCode As MSForms.ReturnInteger, ByVal Shift As Short) Handles chkAllowManualEntry.KeyUp
+    frmAskPass = New frmSecurity(General.Application)
     frmAskPass.bEnabled = CType(chkAllowManualEntry.Value, Boolean)
+    frmAskPass.strPass = oSettings.ManualEntryPassword
     frmAskPass.frmPrefs = Me
     frmAskPass.Show()
   End Sub

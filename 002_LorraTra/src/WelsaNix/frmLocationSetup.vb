@@ -98,7 +98,7 @@ Partial Public Class frmLocationSetup
         Return tempBool
     End Function
 
-    Private Sub cmdApply_Click()
+    Private Sub cmdApply_Click() Handles cmdApply.Click
         TerminalAName = txtLocationAName.Value
         TerminalBName = txtLocationBName.Value
         ' Val reads only the leading number, so empty or non-numeric text gives 0.
@@ -115,12 +115,12 @@ Partial Public Class frmLocationSetup
         Canceled = False
     End Sub
 
-    Private Sub cmdCancel_Click()
+    Private Sub cmdCancel_Click() Handles cmdCancel.Click
         frmThis = Nothing
         Application.Run("DestroyForm", ModNum)
     End Sub
 
-    Private Sub cmdOK_Click()
+    Private Sub cmdOK_Click() Handles cmdOK.Click
         ' Apply runs first. The dialog closes only if Canceled is False afterwards.
         cmdApply_Click()
         If Canceled Then Return
@@ -128,18 +128,18 @@ Partial Public Class frmLocationSetup
         Application.Run("DestroyForm", ModNum)
     End Sub
 
-    Private Sub txtNoFibres_Change()
+    Private Sub txtNoFibres_Change() Handles txtNoFibres.Change
         FibreCount = Val(txtNoFibres.Value)
     End Sub
 
-    Private Sub txtLocationAName_Change()
+    Private Sub txtLocationAName_Change() Handles txtLocationAName.Change
         Try
             UpdateLocationCombo()
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub txtLocationBName_Change()
+    Private Sub txtLocationBName_Change() Handles txtLocationBName.Change
         Try
             UpdateLocationCombo()
         Catch ex As Exception

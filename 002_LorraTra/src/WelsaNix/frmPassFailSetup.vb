@@ -51,7 +51,7 @@ Partial Public Class frmPassFailSetup
 
 	Dim RefRead As Boolean
 	
-	Private Sub mpgOptions_Change()
+	Private Sub mpgOptions_Change() Handles mpgOptions.Change
 		
 		' MultiPage Value is the zero-based page index. This branch therefore runs once, the first
 		' time the second page is shown, and RefRead then stays True.
@@ -64,7 +64,7 @@ Partial Public Class frmPassFailSetup
 	End Sub
 	
 	
-	Private Sub optStandard1_Click()
+	Private Sub optStandard1_Click() Handles optStandard1.Click
 		'Recover the parameters from the spectral attenuation for the selected lambda
 		
 		ChosenFormula1 = 0
@@ -73,7 +73,7 @@ Partial Public Class frmPassFailSetup
 		
 	End Sub
 	
-	Private Sub optCustom1_Click()
+	Private Sub optCustom1_Click() Handles optCustom1.Click
 		
 		ChosenFormula1 = 1
 		FillParameters(1, ChosenFormula1)
@@ -81,7 +81,7 @@ Partial Public Class frmPassFailSetup
 		
 	End Sub
 	
-	Private Sub optSimpleLimit1_Click()
+	Private Sub optSimpleLimit1_Click() Handles optSimpleLimit1.Click
 		
 		' A simple limit is entered directly, so no limit is recalculated here.
 		ChosenFormula1 = 2
@@ -89,7 +89,7 @@ Partial Public Class frmPassFailSetup
 		
 	End Sub
 	
-	Private Sub optStandard2_Click()
+	Private Sub optStandard2_Click() Handles optStandard2.Click
 		'Recover the parameters from the spectral attenuation for the selected lambda
 		
 		ChosenFormula2 = 0
@@ -98,7 +98,7 @@ Partial Public Class frmPassFailSetup
 		
 	End Sub
 	
-	Private Sub optCustom2_Click()
+	Private Sub optCustom2_Click() Handles optCustom2.Click
 		
 		ChosenFormula2 = 1
 		FillParameters(2, ChosenFormula2)
@@ -106,7 +106,7 @@ Partial Public Class frmPassFailSetup
 		
 	End Sub
 	
-	Private Sub optSimpleLimit2_Click()
+	Private Sub optSimpleLimit2_Click() Handles optSimpleLimit2.Click
 		
 		' As for the first wavelength, a simple limit is not recalculated.
 		ChosenFormula2 = 2
@@ -114,13 +114,13 @@ Partial Public Class frmPassFailSetup
 		
 	End Sub
 	
-    Private Sub cmdCancel_Click()
+    Private Sub cmdCancel_Click() Handles cmdCancel.Click
         Canceled = True
         ' Canceled is set before Dispose so the caller can still read it once the form is gone.
         Me.Dispose()
     End Sub
 
-	Private Sub cmdOK_Click()
+	Private Sub cmdOK_Click() Handles cmdOK.Click
         Canceled = False
         With Me
             ' Any exception is swallowed. The dialog then stays open, Canceled stays False, and
@@ -278,7 +278,7 @@ Partial Public Class frmPassFailSetup
         End Select
     End Sub
 
-	Private Sub txtConnectorLoss1_Change()
+	Private Sub txtConnectorLoss1_Change() Handles txtConnectorLoss1.Change
 		
 		' A parameter change recalculates the limit for its own wavelength only.
 		CL1 = DVal(txtConnectorLoss1.Value)
@@ -286,14 +286,14 @@ Partial Public Class frmPassFailSetup
 		
 	End Sub
 	
-	Private Sub txtConnectorLoss2_Change()
+	Private Sub txtConnectorLoss2_Change() Handles txtConnectorLoss2.Change
 		
 		CL2 = DVal(txtConnectorLoss2.Value)
 		LimitValRecalc(2)
 		
 	End Sub
 	
-	Private Sub txtConnectors_Change()
+	Private Sub txtConnectors_Change() Handles txtConnectors.Change
 		
 		' Counts and length apply to both wavelengths, so the change recalculates both.
 		ConnectorCount = Val(txtConnectors.Value)
@@ -301,87 +301,87 @@ Partial Public Class frmPassFailSetup
 		
 	End Sub
 	
-	Private Sub txtCouplerRatio1_Change()
+	Private Sub txtCouplerRatio1_Change() Handles txtCouplerRatio1.Change
 		
 		CR1 = DVal(txtCouplerRatio1.Value)
 		LimitValRecalc(1)
 		
 	End Sub
 	
-	Private Sub txtCouplerRatio2_Change()
+	Private Sub txtCouplerRatio2_Change() Handles txtCouplerRatio2.Change
 		
 		CR2 = DVal(txtCouplerRatio2.Value)
 		LimitValRecalc(2)
 	End Sub
 	
-	Private Sub txtDevices_Change()
+	Private Sub txtDevices_Change() Handles txtDevices.Change
 		
 		DeviceCount = Val(txtDevices.Value)
 		RecalcPassFail()
 		
 	End Sub
 	
-	Private Sub txtFibreAttenuation1_Change()
+	Private Sub txtFibreAttenuation1_Change() Handles txtFibreAttenuation1.Change
 		
 		FA1 = DVal(txtFibreAttenuation1.Value)
 		LimitValRecalc(1)
 	End Sub
 	
-	Private Sub txtFibreAttenuation2_Change()
+	Private Sub txtFibreAttenuation2_Change() Handles txtFibreAttenuation2.Change
 		
 		FA2 = DVal(txtFibreAttenuation2.Value)
 		LimitValRecalc(2)
 	End Sub
 	
-	Private Sub txtLength_Change()
+	Private Sub txtLength_Change() Handles txtLength.Change
 		
 		FibreLength = DVal(txtLength.Value)
 		RecalcPassFail()
 		
 	End Sub
 	
-	Private Sub txtORLLoss1_Change()
+	Private Sub txtORLLoss1_Change() Handles txtORLLoss1.Change
 		
 		' Only the value is stored; no limit recalculation follows a change here.
 		OL1 = DVal(txtORLLoss1.Value)
 		
 	End Sub
 	
-	Private Sub txtORLLoss2_Change()
+	Private Sub txtORLLoss2_Change() Handles txtORLLoss2.Change
 		
 		OL2 = DVal(txtORLLoss2.Value)
 		
 	End Sub
 	
-	Private Sub txtSpliceLoss1_Change()
+	Private Sub txtSpliceLoss1_Change() Handles txtSpliceLoss1.Change
 		
 		SL1 = DVal(txtSpliceLoss1.Value)
 		LimitValRecalc(1)
 		
 	End Sub
 	
-	Private Sub txtSpliceLoss2_Change()
+	Private Sub txtSpliceLoss2_Change() Handles txtSpliceLoss2.Change
 		
 		SL2 = DVal(txtSpliceLoss2.Value)
 		LimitValRecalc(2)
 		
 	End Sub
 	
-	Private Sub txtSplices_Change()
+	Private Sub txtSplices_Change() Handles txtSplices.Change
 		
 		SpliceCount = Val(txtSplices.Value)
 		RecalcPassFail()
 		
 	End Sub
 	
-	Private Sub txtUncertainty1_Change()
+	Private Sub txtUncertainty1_Change() Handles txtUncertainty1.Change
 		
 		UA1 = DVal(txtUncertainty1.Value)
 		LimitValRecalc(1)
 		
 	End Sub
 	
-	Private Sub txtUncertainty2_Change()
+	Private Sub txtUncertainty2_Change() Handles txtUncertainty2.Change
 		
 		UA2 = DVal(txtUncertainty2.Value)
 		LimitValRecalc(2)

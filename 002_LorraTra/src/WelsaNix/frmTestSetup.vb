@@ -176,22 +176,22 @@ ORLovrOK:
     End Function
     'Enable couple of disable reference options based on manual setting.
 
-    Private Sub chkLossTestAtoB_Click()
+    Private Sub chkLossTestAtoB_Click() Handles chkLossTestAtoB.Click
         RevalDirections()
     End Sub
 
-    Private Sub chkLossTestBtoA_Click()
+    Private Sub chkLossTestBtoA_Click() Handles chkLossTestBtoA.Click
         RevalDirections()
     End Sub
 
-    Private Sub chkORLTestAtA_Click()
+    Private Sub chkORLTestAtA_Click() Handles chkORLTestAtA.Click
         RevalDirections()
     End Sub
 
-    Private Sub chkORLTestAtB_Click()
+    Private Sub chkORLTestAtB_Click() Handles chkORLTestAtB.Click
         RevalDirections()
     End Sub
-    Private Sub chkRefManual_Click()
+    Private Sub chkRefManual_Click() Handles chkRefManual.Click
         ' A manual reference disables the location options, and Apply then stores MeterRefLocation
         ' as 0.
         If chkRefManual.Value <> False Then
@@ -204,7 +204,7 @@ ORLovrOK:
     End Sub
 
     'just save inputs at this point, does not dismiss the form
-    Private Sub cmdApply_Click()
+    Private Sub cmdApply_Click() Handles cmdApply.Click
         ' This stays 0 when the manual box is checked or when neither location option is selected.
         MeterRefLocation = 0
         If chkRefManual.Value <> False Then MeterRefLocation = 0 : GoTo SOLOCDone
@@ -242,12 +242,12 @@ SOLOCDone:
     Private WithEvents frmThis As MSForms.UserForm
     ' End MSForms FBL
 
-    Private Sub cmdCancel_Click()
+    Private Sub cmdCancel_Click() Handles cmdCancel.Click
         ' Cancel stores nothing, so the public fields keep whatever Apply last saved.
         Dispose()
     End Sub
 
-    Private Sub cmdOK_Click()
+    Private Sub cmdOK_Click() Handles cmdOK.Click
         ' Apply runs first, so the stored settings match the controls when the form closes.
         cmdApply_Click()
         If Canceled Then Exit Sub
