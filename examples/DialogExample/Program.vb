@@ -8,7 +8,7 @@ Module Program
         KIDRV.StandIn.Driver.Register()
         Dim app As New Excel.Application
 
-        Dim kitsError As New frmKitsError(app) With {.ProgName = "LorraTra: ", .EnableExit = True}
+        Dim kitsError As New frmKitsError(app) With {.ProgName = "LorraTra: ", .EnableExit = True, .Message = "No answer from the meter on COM1"}
         AddHandler kitsError.Shown, Sub() kitsError.AcceptButton.PerformClick() ' the user presses Enter: Retry
         kitsError.Show()
         Console.WriteLine("Kits error dialog """ & kitsError.Text & """: UserSel " & kitsError.UserSel)

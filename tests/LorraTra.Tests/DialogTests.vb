@@ -10,14 +10,17 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub KitsErrorRetryGivesFourAndManualRetry()
-        Dim dlg As New frmKitsError(Nothing) With {.ProgName = "Kits ", .EnableExit = True}
+    Public Sub KitsErrorShowsTheMessageAndRetryGivesFourAndManualRetry()
+        Dim shown As String = Nothing
+        Dim dlg As New frmKitsError(Nothing) With {.ProgName = "Kits ", .EnableExit = True, .Message = "No meter on COM1"}
         Drive(dlg, Sub()
+                       shown = dlg.Label1.Text
                        dlg.chkManualRetry.Checked = True
                        dlg.cmdRetry.PerformClick()
                    End Sub)
         Assert.Equal(4, dlg.UserSel)
         Assert.True(dlg.ManualRetry)
+        Assert.Equal("No meter on COM1", shown)
         Assert.Equal("Kits Kits error", dlg.Text)
         Assert.Equal("Retry", dlg.cmdRetry.Text)
     End Sub
@@ -34,12 +37,15 @@ Public Class DialogTests
         Assert.Equal(1, dlg.UserSel)
         Assert.False(dlg.ManualRetry)
 
+        Dim exitCloses As Boolean
         dlg = New frmKitsError(Nothing) With {.EnableExit = True}
         Drive(dlg, Sub()
                        dlg.cmdExit.PerformClick()
-                       dlg.Close()
+                       exitCloses = dlg.DialogResult <> DialogResult.None
+                       If Not exitCloses Then dlg.Close()
                    End Sub)
         Assert.Equal(2, dlg.UserSel)
+        Assert.True(exitCloses)
     End Sub
 
     <Fact>

@@ -91,6 +91,7 @@ Partial Class frmKitsError
         Me.cmdExit.AccessibleName = resources.GetString("cmdExit.AccessibleName")
         Me.cmdExit.Anchor = CType(resources.GetObject("cmdExit.Anchor"), System.Windows.Forms.AnchorStyles)
         Me.cmdExit.BackgroundImage = CType(resources.GetObject("cmdExit.BackgroundImage"), System.Drawing.Image)
+        Me.cmdExit.DialogResult = System.Windows.Forms.DialogResult.Abort
         Me.cmdExit.Dock = CType(resources.GetObject("cmdExit.Dock"), System.Windows.Forms.DockStyle)
         Me.cmdExit.Enabled = CType(resources.GetObject("cmdExit.Enabled"), Boolean)
         Me.cmdExit.FlatStyle = CType(resources.GetObject("cmdExit.FlatStyle"), System.Windows.Forms.FlatStyle)

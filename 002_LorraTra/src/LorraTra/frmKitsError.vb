@@ -53,6 +53,7 @@ Public Class frmKitsError
             cmdExit.Text = General.LegacyError(1088051, 4)
         End If
         idnCurrentCulture = Nothing
+        Label1.Text = Message
 
 
         ' EnableExit is read only here, so the caller must set it before showing the form.
