@@ -126,8 +126,9 @@ namespace Interop.MelbeRa {
                 global::System.Threading.Monitor.Enter(this);
                 try {
                     // The count is read once. This is sound because the loop exits on the first
-                    // match and never continues after RemoveAt.
-                    int helperCount = this.m_aEventSinkHelpers.Count;
+                    // match and never continues after RemoveAt. While no sink is held the list is
+                    // null, the count is 0 and the remove does nothing.
+                    int helperCount = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                     int helperIndex = 0;
                     for (
                     ; (helperIndex < helperCount); 
@@ -189,7 +190,7 @@ namespace Interop.MelbeRa {
             remove {
                 global::System.Threading.Monitor.Enter(this);
                 try {
-                    int helperCount = this.m_aEventSinkHelpers.Count;
+                    int helperCount = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                     int helperIndex = 0;
                     for (
                     ; (helperIndex < helperCount); 
@@ -247,7 +248,7 @@ namespace Interop.MelbeRa {
             remove {
                 global::System.Threading.Monitor.Enter(this);
                 try {
-                    int helperCount = this.m_aEventSinkHelpers.Count;
+                    int helperCount = ((this.m_aEventSinkHelpers == null) ? 0 : this.m_aEventSinkHelpers.Count);
                     int helperIndex = 0;
                     for (
                     ; (helperIndex < helperCount); 

@@ -121,6 +121,8 @@ public class EventProviderTests
 		int ticks = 0;
 		_KIMeterEvents_NewDataEventHandler onData = (p, e) => power = p;
 		_KIMeterEvents_TimerEventHandler onTimer = e => ticks++;
+		events.NewData -= onData;
+		events.NewATData -= (d, e) => { };
 		events.NewData += onData;
 		events.Timer += onTimer;
 		Device.Power = -7.5;
@@ -139,6 +141,7 @@ public class EventProviderTests
 		Assert.Null(ConnectionPoint);
 		control.Poll();
 		Assert.Equal(2, ticks);
+		events.Timer -= onTimer;
 	}
 
 	[Fact]
