@@ -106,6 +106,11 @@ Public Class DialogTests
         Assert.Equal(2, dlg.Button)
         Assert.Equal(1310, dlg.Lambda)
         Assert.Equal(-18.25, dlg.Reference)
+
+        dlg = New frmReference() With {.Lambda2 = 1550, .Reading2 = -20.5}
+        Drive(dlg, Sub() dlg.cmdSetRef.PerformClick())
+        Assert.Equal(1550, dlg.Lambda)
+        Assert.Equal(-20.5, dlg.Reference)
     End Sub
 
     <Fact>

@@ -96,7 +96,8 @@ Partial Public Class frmReference
                 .Lambda = Lambda2
                 .Reading = Reading2
                 ' The list is sorted, so position 0, the first one returned, is the item shown first.
-                If .Index < nIndex Then
+                ' With no Lambda1 listed this is the only item.
+                If nIndex < 0 OrElse .Index < nIndex Then
                     nIndex = .Index
                 End If
             End With
