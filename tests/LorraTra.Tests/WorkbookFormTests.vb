@@ -37,7 +37,7 @@ Public Class WorkbookFormTests
 
     <Fact>
     Public Sub TestSetupRefusesNoDirectionAndNoUsefulDataAndCancelCloses()
-        Dim setup As New frmTestSetup(app) With {.ConnectedMeter = 1, .Canceled = True}
+        Dim setup As New frmTestSetup(app) With {.ConnectedMeter = 1}
         setup.Show()
         Assert.Equal({"At least one test direction must be enabled"}, Messages(Sub() Click(app, 12, "cmdOK")))
         Check(app, 12, "chkLossTestAtoB").PerformClick()
@@ -67,7 +67,7 @@ Public Class WorkbookFormTests
     End Sub
 
     Private Function NewPrefs() As frmKitsPrefs
-        Dim prefs As New frmKitsPrefs(app) With {.oSettings = New PreferenceSettings With {.AutotestWait = 5}, .Canceled = True}
+        Dim prefs As New frmKitsPrefs(app) With {.oSettings = New PreferenceSettings With {.AutotestWait = 5, .DisplaySheetTabs = True}, .Canceled = True}
         prefs.Show()
         Return prefs
     End Function
@@ -84,6 +84,7 @@ Public Class WorkbookFormTests
             Assert.Equal(3, .SerialPort)
             Assert.True(.HideExcelBars)
             Assert.False(.HideFormularBar)
+            Assert.False(.DisplaySheetTabs)
             Assert.True(.ShowFormulaSection)
             Assert.False(.PrintFormulaSection)
             Assert.Equal(30, .AutotestWait)
@@ -154,6 +155,7 @@ Public Class WorkbookFormTests
     <Fact>
     Public Sub LocationSetupRefusesAMeterWithNoUsefulData()
         Dim location As frmLocationSetup = NewLocation(1)
+        location.Canceled = False
         Assert.Equal({"There is no useful data from this meter"}, Messages(Sub() Click(app, 11, "cmdOK")))
         Assert.Equal(1, location.ConnectedMeter)
         Assert.True(location.Canceled)

@@ -59,9 +59,9 @@ Public Class frmKitsPrefs
                 ' which saves 0.
                 .SerialPort = cboPort.ListIndex + 1
 
-                If chkHideExcelBars.Value = True Then .HideExcelBars = True
-                If chkHideFormularBar.Value = True Then .HideFormularBar = True
-                If chkDisplaySheetTabs.Value = True Then .DisplaySheetTabs = True
+                .HideExcelBars = chkHideExcelBars.Value
+                .HideFormularBar = chkHideFormularBar.Value
+                .DisplaySheetTabs = chkDisplaySheetTabs.Value
 
                 ' These section settings are stored as the strings "TRUE" and "FALSE", not as
                 ' Boolean values.

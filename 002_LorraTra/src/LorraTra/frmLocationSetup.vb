@@ -134,10 +134,11 @@ Partial Public Class frmLocationSetup
         ConnectedMeter = cboMeterLocation.ListIndex + 1
         If Not ValidateRefLogic() Then
             MsgBox("There is no useful data from this meter")
+            Canceled = True
             Exit Sub
         End If
-        ' Canceled is set False only when validation passes; cmdOK_Click reads it to decide
-        ' whether to close.
+        ' Canceled is set False only when validation passes, and True when it fails; cmdOK_Click
+        ' reads it to decide whether to close.
         Canceled = False
     End Sub
 
@@ -148,7 +149,7 @@ Partial Public Class frmLocationSetup
 
     Private Sub cmdOK_Click() Handles cmdOK.Click
         Call cmdApply_Click()
-        ' The dialog stays open only if Canceled is still True after Apply.
+        ' The dialog stays open only if Canceled is True after Apply.
         If Canceled Then Exit Sub
         frmThis = Nothing
         General.Application.Run("DestroyForm", ModNum)

@@ -262,10 +262,12 @@ Public Class frmTestSetup
         ' This must run before ValidateRefLogic, which reads the TestDirection it sets.
         If Not RevalDirections() Then
             MsgBox("At least one test direction must be enabled", vbOKOnly)
+            Canceled = True
             Exit Sub
         End If
         If Not ValidateRefLogic() Then 'Stopgap tests in ValidateRefLogic for parameter validity and other considerations(States future program intentions. Perform no post-checking)
             MsgBox("There is no useful data from this meter", vbOKOnly)
+            Canceled = True
             Exit Sub
         End If
         ' These are stored only after both checks pass. A failed Apply has already updated the
@@ -281,8 +283,7 @@ Public Class frmTestSetup
     Private Sub cmdOK_Click() Handles cmdOK.Click
         Call cmdApply_Click()
         ' OK closes the form only while Canceled is False. Apply sets it False only after every
-        ' check passes, so a caller that sets Canceled True before Show keeps the form open when
-        ' Apply fails.
+        ' check passes and True when one fails, so a failed Apply keeps the form open.
         If Canceled Then
             Exit Sub
         Else

@@ -50,9 +50,9 @@ Public Class frmKitsPrefs
                 ' ListIndex is zero-based, so the first port in the list is stored as 1, and
                 ' having no selection (-1) stores 0.
                 .SerialPort = cboPort.ListIndex + 1
-                If chkHideExcelBars.Value = True Then .HideExcelBars = True
-                If chkHideFormularBar.Value = True Then .HideFormularBar = True
-                If chkDisplaySheetTabs.Value = True Then .DisplaySheetTabs = True
+                .HideExcelBars = chkHideExcelBars.Value
+                .HideFormularBar = chkHideFormularBar.Value
+                .DisplaySheetTabs = chkDisplaySheetTabs.Value
                 ' These flags are stored as the strings "TRUE" and "FALSE", not as Booleans.
                 .ShowFormulaSection = IIf(chkShowFormulaSection.Value, "TRUE", "FALSE")
                 .PrintFormulaSection = IIf(chkPrintFormulaSection.Value, "TRUE", "FALSE")

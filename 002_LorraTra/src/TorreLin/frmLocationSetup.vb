@@ -130,6 +130,7 @@ Partial Public Class frmLocationSetup
         ' fails.
         If Not ValidateRefLogic() Then
             MsgBox("There is no useful data from this meter")
+            Canceled = True
             Exit Sub
         End If
         Canceled = False
@@ -140,7 +141,7 @@ Partial Public Class frmLocationSetup
         General.Application.Run("DestroyForm", ModNum)
     End Sub
     Private Sub cmdOK_Click() Handles cmdOK.Click
-        ' OK applies first and closes only if Canceled is still False afterwards.
+        ' OK applies first and closes only if Canceled is False afterwards.
         cmdApply_Click()
         If Canceled Then Exit Sub
         frmThis = Nothing

@@ -345,8 +345,9 @@ Namespace TorreLin
             'Ensure at least one test direction is enabled
             If Not RevalDirections() Then
                 ' Settings stored above stay changed even though Apply stops here, and Canceled is
-                ' not touched.
+                ' set so that OK keeps the form open.
                 MsgBox("At least one test direction must be enabled")
+                Canceled = True
                 Exit Sub
             End If
 
@@ -358,6 +359,7 @@ Namespace TorreLin
                 ' This check depends on TestDirection from RevalDirections just above and
                 ' MeterRefLocation set earlier, so the order must stay.
                 MsgBox("There is no useful data from this meter")
+                Canceled = True
                 Exit Sub
             End If
 

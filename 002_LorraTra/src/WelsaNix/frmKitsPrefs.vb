@@ -53,17 +53,10 @@ Public Class frmKitsPrefs
         ' ListIndex is zero-based, so the third entry (index 2) gives port 3. With nothing
         ' selected ListIndex is -1, which gives 0.
         .SerialPort = CType((cboPort.ListIndex + 1), Integer)
-        ' These three settings are written only when ticked. An unticked box leaves whatever value
-        ' oSettings already held.
-        If chkHideExcelBars.Value = True Then
-          .HideExcelBars = True
-        End If
-        If chkHideFormularBar.Value = True Then
-          .HideFormularBar = True
-        End If
-        If chkDisplaySheetTabs.Value = True Then
-          .DisplaySheetTabs = True
-        End If
+        ' These three settings follow their boxes, so an unticked box clears the setting.
+        .HideExcelBars = CType(chkHideExcelBars.Value, Boolean)
+        .HideFormularBar = CType(chkHideFormularBar.Value, Boolean)
+        .DisplaySheetTabs = CType(chkDisplaySheetTabs.Value, Boolean)
 
         ' IIf yields the string "TRUE" or "FALSE", and CType parses it back, so the setting ends
         ' up matching the box.

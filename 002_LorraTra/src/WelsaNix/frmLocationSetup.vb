@@ -106,10 +106,11 @@ Partial Public Class frmLocationSetup
         ' Converts the zero-based list position into the 1-based meter number that
         ' ValidateRefLogic encodes.
         ConnectedMeter = cboMeterLocation.ListIndex + 1
-        ' On failure Canceled is left as it was, so the values above are already stored even
-        ' though the dialog reports no useful data.
+        ' On failure Canceled is set, so OK keeps the dialog open; the values above are already
+        ' stored.
         If Not ValidateRefLogic() Then
             MsgBox("There is no useful data from this meter")
+            Canceled = True
             Return
         End If
         Canceled = False

@@ -223,11 +223,13 @@ SOLOCDone:
         'Set result code
         If RevalDirections() = False Then
             MsgBox("At least one test direction must be enabled", vbOKOnly)
+            Canceled = True
             Exit Sub
         End If
 
         If ValidateRefLogic() = False Then
             MsgBox("There is no useful data from this meter", vbOKOnly)
+            Canceled = True
             Exit Sub
         End If
         'Valic re-altive parameterless to plugin operation.
