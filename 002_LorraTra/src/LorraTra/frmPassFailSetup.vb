@@ -177,7 +177,7 @@ Partial Public Class frmPassFailSetup
 
 	Private Sub cmdOK_Click() Handles cmdOK.Click
 		Canceled = False
-		' Any exception while parsing or storing is swallowed, and Me.Dispose is then not reached.
+		' Any exception while parsing or storing is shown, and Me.Dispose is then not reached.
 		' The dialog stays open with Canceled already False and Settings possibly half written.
 		Try
 			FibreLength = DVal(txtLength.Value)
@@ -219,6 +219,7 @@ Partial Public Class frmPassFailSetup
 
 			Me.Dispose()
 		Catch ex As Exception
+			MsgBox(ex.Message)
 		End Try
 	End Sub
 

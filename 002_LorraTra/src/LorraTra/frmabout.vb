@@ -45,12 +45,13 @@ Public Class frmAbout
 
     Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            System.Drawing.Image.FromFile(AppDirectory & "Custom\" & SplashFile)
+            System.Drawing.Image.FromFile(AppDirectory & "Custom\" & SplashFile).Dispose()
             ' Test loading of image file, but don't
             ' assign it to PictureBox1 if error occurs
         Catch ex As Exception
         End Try
 
+        RemoveHandler myTimer.Tick, AddressOf OnTick
         AddHandler myTimer.Tick, AddressOf OnTick
         ' Interval is in milliseconds, so 3000 closes the form after three seconds.
         myTimer.Interval = 3000

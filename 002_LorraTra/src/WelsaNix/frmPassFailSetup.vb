@@ -123,7 +123,7 @@ Partial Public Class frmPassFailSetup
 	Private Sub cmdOK_Click() Handles cmdOK.Click
         Canceled = False
         With Me
-            ' Any exception is swallowed. The dialog then stays open, Canceled stays False, and
+            ' Any exception is shown. The dialog then stays open, Canceled stays False, and
             ' any settings written before the failure remain.
             Try
                 'Length of the fibre - use metres
@@ -159,7 +159,7 @@ Partial Public Class frmPassFailSetup
                 End If
                 Me.Dispose()
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
 
         End With
