@@ -52,14 +52,14 @@ Module General
     End Function
 
     Public Function LegacyError(ByVal nMsgCat As Integer, ByVal nCode As Integer) As String
-        Dim Str As Interop.MelbeRa.ErrMsgs
-        Str = New Interop.MelbeRa.ErrMsgs
-        Str.GetMessage(nMsgCat)
+        Dim Msgs As Interop.MelbeRa.ErrMsgs
+        Msgs = New Interop.MelbeRa.ErrMsgs
+        Msgs.GetMessage(nMsgCat)
         ' nCode counts from 1 while Part counts from 0. A code above PartCount returns Nothing.
-        If nCode <= Str.PartCount() Then
-            LegacyError = Str.Part(nCode - 1)
+        If nCode <= Msgs.PartCount() Then
+            LegacyError = Msgs.Part(nCode - 1)
         End If
-        Str = Nothing
+        Msgs = Nothing
     End Function
 
 End Module

@@ -24,7 +24,7 @@ Public Class frmAutotestReceive
             ' Controls is zero-based, hence the 1 to Count loop reads Item(i - 1); any error ends
             ' the scan silently.
             For i = 1 To frmThis.Controls.Count
-                strCtrl = CStr(frmThis.Controls.Item(i - 1).Name)
+                strCtrl = frmThis.Controls.Item(i - 1).Name
             Next i
         Catch ex As Exception
         End Try

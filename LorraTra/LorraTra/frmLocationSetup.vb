@@ -54,7 +54,7 @@ Partial Public Class frmLocationSetup
 #End Region
 
     Private Function ValidateRefLogic() As Boolean
-        Dim Temp As Integer
+        Dim Combination As Integer
         Dim Valid As Boolean
 
         Valid = False
@@ -64,12 +64,12 @@ Partial Public Class frmLocationSetup
 
         ' With nothing selected, the check returns False and both flags stay False.
         If cboMeterLocation.ListIndex >= 0 Then
-            ' Temp packs both settings into two digits, so ConnectedMeter 2 with MeterRefLocation
-            ' 1 gives 21. Values outside 10 to 22 match no case and leave both flags False, which
-            ' fails validation.
-            Temp = 10 * ConnectedMeter + MeterRefLocation
+            ' Combination packs both settings into two digits, so ConnectedMeter 2 with
+            ' MeterRefLocation 1 gives 21. Values outside 10 to 22 match no case and leave both flags
+            ' False, which fails validation.
+            Combination = 10 * ConnectedMeter + MeterRefLocation
             If TestDirection = 1 Then
-                Select Case Temp
+                Select Case Combination
                     Case 10
                         UseReference = False
                         UseLossReading = False
@@ -92,7 +92,7 @@ Partial Public Class frmLocationSetup
             ElseIf TestDirection = 2 Then
                 ' Direction 2 mirrors direction 1 with the meters swapped: meter 1 here behaves as
                 ' meter 2 does there.
-                Select Case Temp
+                Select Case Combination
                     Case 10
                         UseReference = False
                         UseLossReading = True
@@ -195,7 +195,7 @@ Partial Public Class frmLocationSetup
             Dim Ctl As String
             ' The Controls collection is zero-based, so item Loop1 - 1 is read.
             For Loop1 = 1 To frmThis.Controls.Count
-                Ctl = CType(frmThis.Controls.Item(Loop1 - 1).Name, String)
+                Ctl = frmThis.Controls.Item(Loop1 - 1).Name
                 Select Case Ctl
                     Case "cmdOK"
                         ' Controls that raise events are fetched through the workbook macros keyed

@@ -276,13 +276,13 @@ Partial Public Class frmPassFailSetup
     Public Sub GetStandardValues(ByVal FibreMode As String, ByVal Lambda As Integer, ByRef FA As Double, ByRef SL As Double, ByRef CR As Double, ByRef CL As Double, ByRef UA As Double, ByRef OL As Double)
         ' Excel reports whether the user's regional setting is metric, and every attenuation
         ' default below depends on it.
-        Dim NMInUnits As Boolean = CBool(Application.International(XlApplicationInternational.xlMetric))
+        Dim Metric As Boolean = CBool(Application.International(XlApplicationInternational.xlMetric))
         ' An unrecognised mode leaves all outputs as the caller passed them. A multimode
         ' wavelength other than 850 or 1300 does the same.
         Select Case FibreMode
             Case "MM"
                 If (Lambda = 850) Then
-                    FA = CDbl(IIf(NMInUnits, 3, 4.8))
+                    FA = CDbl(IIf(Metric, 3, 4.8))
                     SL = 0.1
                     CR = 4
                     CL = 0.4
@@ -290,7 +290,7 @@ Partial Public Class frmPassFailSetup
                     OL = -25
                 End If
                 If (Lambda = 1300) Then
-                    FA = CDbl(IIf(NMInUnits, 0.7, 1.12))
+                    FA = CDbl(IIf(Metric, 0.7, 1.12))
                     SL = 0.1
                     CR = 4
                     CL = 0.4
@@ -327,7 +327,7 @@ Partial Public Class frmPassFailSetup
                 ' A non-metric setting scales the value by 1.6, the same factor that turns 3 into
                 ' 4.8 and 0.7 into 1.12 for multimode. Scaling comes before rounding, so 1310 nm
                 ' gives 0.35 when metric and 0.56 (from 0.5635) otherwise.
-                FA = CDbl(IIf(NMInUnits, FA, 1.6 * FA))
+                FA = CDbl(IIf(Metric, FA, 1.6 * FA))
                 FA = Math.Round(FA, 2)
                 SL = 0.1
                 CR = 4

@@ -71,8 +71,8 @@ Public Class frmTestSetup
 #End Region
     Private Function ValidateRefLogic() As Boolean
         Dim FullCode As Integer
-        Dim TestDirA As Integer
-        Dim TestDirB As Integer
+        Dim LossDirection As Integer
+        Dim ORLDirection As Integer
         ' The flags are reset so that nothing survives from an earlier Apply. UseORLReading needs
         ' no reset because the second Select always assigns it.
         ValidateRefLogic = False
@@ -83,9 +83,9 @@ Public Class frmTestSetup
         FullCode = 10 * ConnectedMeter + MeterRefLocation
         ' This splits TestDirection back into its two digits. For example, 21 gives loss code 1
         ' and ORL code 2.
-        TestDirA = TestDirection Mod 10
-        TestDirB = TestDirection \ 10
-        Select Case TestDirA
+        LossDirection = TestDirection Mod 10
+        ORLDirection = TestDirection \ 10
+        Select Case LossDirection
             '********Code is 10*(ConnectedMeter)+(MeterRefLocation)**************
             Case 1 'A to B loss and optional ref or for Dual meter without A LossTest, make sure there is no bad reading in A loss
                 Select Case FullCode
@@ -144,8 +144,8 @@ Public Class frmTestSetup
                 UseLossReading = False
                 UseReference = False
         End Select
-        '********Code is 10*(ConnectedMeter)+(TestDirB)***********************************
-        FullCode = 10 * ConnectedMeter + TestDirB
+        '********Code is 10*(ConnectedMeter)+(ORLDirection)*******************************
+        FullCode = 10 * ConnectedMeter + ORLDirection
         Select Case FullCode
             Case 10 'Connected to A only with A to B testing.  No ORL reading
                 UseORLReading = False
@@ -170,33 +170,33 @@ Public Class frmTestSetup
         If (UseORLReading Or UseLossReading Or UseReference) Then ValidateRefLogic = True
     End Function
     Private Function RevalDirections()
-        Dim DirectionA As Integer
-        Dim DirectionB As Integer
+        Dim LossDirection As Integer
+        Dim ORLDirection As Integer
         If (chkLossTestAtoB.Value = True) And (chkLossTestBtoA.Value = True) Then
-            DirectionA = 0
+            LossDirection = 0
         ElseIf (chkLossTestAtoB.Value = True) And (chkLossTestBtoA.Value = False) Then
-            DirectionA = 1
+            LossDirection = 1
         ElseIf (chkLossTestAtoB.Value = False) And (chkLossTestBtoA.Value = True) Then
-            DirectionA = 2
+            LossDirection = 2
         Else
-            DirectionA = 3
+            LossDirection = 3
         End If
         If (chkORLTestAtA.Value = True) And (chkORLTestAtB.Value = False) Then
-            DirectionB = 1
+            ORLDirection = 1
         ElseIf (chkORLTestAtA.Value = False) And (chkORLTestAtB.Value = True) Then
-            DirectionB = 2
+            ORLDirection = 2
         ElseIf (chkORLTestAtA.Value = True) And (chkORLTestAtB.Value = True) Then
-            DirectionB = 3
+            ORLDirection = 3
         Else
-            DirectionB = 0
+            ORLDirection = 0
         End If
-        If (DirectionA = 3 And DirectionB = 0) Then 'Invalid combination
+        If (LossDirection = 3 And ORLDirection = 0) Then 'Invalid combination
             RevalDirections = False
         Else
             RevalDirections = True
             ' For example, A to B loss with ORL at B gives 1 + 10 * 2 = 21. When no test is
             ' ticked, TestDirection keeps its last valid value.
-            TestDirection = DirectionA + 10 * DirectionB
+            TestDirection = LossDirection + 10 * ORLDirection
         End If
     End Function
     ''' <summary>
@@ -296,50 +296,50 @@ Public Class frmTestSetup
     'references the index to the controls collection 
     Private Sub ConnectHandler()
         Dim i As Integer
-        Dim sType As String
+        Dim strCtrl As String
         Try
             With frmThis 'Load any control of known type into variable and then combine Handles to it.)
                 For i = 1 To .Controls.Count
                     ' The Controls collection is zero-based while the loop runs from 1.
-                    sType = .Controls.Item(i - 1).Name
+                    strCtrl = .Controls.Item(i - 1).Name
                     'See if control types that are important in more than one statement below otherwise, see Select below
-                    Select Case sType
+                    Select Case strCtrl
                         Case "cmdOK"
                             ' Assigning to a WithEvents field attaches its Handles methods.
                             ' Controls not returned here never raise the click handlers.
-                            cmdOK = Application.Run("FormButton", ModNum, sType)
+                            cmdOK = Application.Run("FormButton", ModNum, strCtrl)
                         Case "cmdApply"
-                            cmdApply = Application.Run("FormButton", ModNum, sType)
+                            cmdApply = Application.Run("FormButton", ModNum, strCtrl)
                         Case "cmdCancel"
-                            cmdCancel = Application.Run("FormButton", ModNum, sType)
+                            cmdCancel = Application.Run("FormButton", ModNum, strCtrl)
                         Case "chkRefManual"
-                            chkRefManual = Application.Run("FormCheckbox", ModNum, sType)
+                            chkRefManual = Application.Run("FormCheckbox", ModNum, strCtrl)
                         Case "chkEnableHoldForm"
-                            chkEnableHoldForm = Application.Run("FormCheckbox", ModNum, sType)
+                            chkEnableHoldForm = Application.Run("FormCheckbox", ModNum, strCtrl)
                         Case "chkLossTestAtoB"
-                            chkLossTestAtoB = Application.Run("FormCheckbox", ModNum, sType)
+                            chkLossTestAtoB = Application.Run("FormCheckbox", ModNum, strCtrl)
                         Case "chkLossTestBtoA"
-                            chkLossTestBtoA = Application.Run("FormCheckbox", ModNum, sType)
+                            chkLossTestBtoA = Application.Run("FormCheckbox", ModNum, strCtrl)
                         Case "chkORLTestAtA"
-                            chkORLTestAtA = Application.Run("FormCheckbox", ModNum, sType)
+                            chkORLTestAtA = Application.Run("FormCheckbox", ModNum, strCtrl)
                         Case "chkORLTestAtB"
-                            chkORLTestAtB = Application.Run("FormCheckbox", ModNum, sType)
+                            chkORLTestAtB = Application.Run("FormCheckbox", ModNum, strCtrl)
                         Case "chkKeepSourceOn"
-                            chkKeepSourceOn = Application.Run("FormCheckbox", ModNum, sType)
+                            chkKeepSourceOn = Application.Run("FormCheckbox", ModNum, strCtrl)
                         Case "optRefLocal"
-                            optRefLocal = Application.Run("FormOptionButton", ModNum, sType)
+                            optRefLocal = Application.Run("FormOptionButton", ModNum, strCtrl)
                         Case "optRefRemote"
-                            optRefRemote = Application.Run("FormOptionButton", ModNum, sType)
+                            optRefRemote = Application.Run("FormOptionButton", ModNum, strCtrl)
                         Case "optDualWavelength"
-                            optDualWavelength = Application.Run("FormOptionButton", ModNum, sType)
+                            optDualWavelength = Application.Run("FormOptionButton", ModNum, strCtrl)
                         Case "optSingleWavelength1st"
-                            optSingleWavelength1st = Application.Run("FormOptionButton", ModNum, sType)
+                            optSingleWavelength1st = Application.Run("FormOptionButton", ModNum, strCtrl)
                         Case "optSingleWavelength2nd"
-                            optSingleWavelength2nd = Application.Run("FormOptionButton", ModNum, sType)
+                            optSingleWavelength2nd = Application.Run("FormOptionButton", ModNum, strCtrl)
                         Case "cboWavelength1"
-                            cboWavelength1 = Application.Run("FormCombo", ModNum, sType)
+                            cboWavelength1 = Application.Run("FormCombo", ModNum, strCtrl)
                         Case "cboWavelength2"
-                            cboWavelength2 = Application.Run("FormCombo", ModNum, sType)
+                            cboWavelength2 = Application.Run("FormCombo", ModNum, strCtrl)
                         ' Frames and labels are taken straight from the collection because no
                         ' events are handled for them.
                         Case "mpgSections" : mpgSections = .Controls.Item(i - 1)

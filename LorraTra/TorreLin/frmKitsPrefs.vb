@@ -110,42 +110,42 @@ Public Class frmKitsPrefs
 
         Try
             Dim i As Int32 = 0
-            Dim cStr_sender As String = vbNullString
+            Dim strCtrl As String = vbNullString
             ' The Controls collection is zero-based, so i - 1 runs from 0 to Count - 1.
             For i = 1 To frmThis.Controls.Count
-                cStr_sender = frmThis.Controls(i - 1).Name()
-                Select Case cStr_sender
+                strCtrl = frmThis.Controls(i - 1).Name()
+                Select Case strCtrl
 
                     Case "cboPort"
                         ' Controls that have event handlers here are fetched through workbook
                         ' macros by ModNum and name. Text box, pages, frames and labels are taken
                         ' straight from Controls and have no handlers.
-                        cboPort = Application.Run("FormCombo", ModNum, cStr_sender)
+                        cboPort = Application.Run("FormCombo", ModNum, strCtrl)
                     Case "CheckShowBottomLogArea"
-                        CheckShowBottomLogArea = Application.Run("FormCheckbox", ModNum, cStr_sender)
+                        CheckShowBottomLogArea = Application.Run("FormCheckbox", ModNum, strCtrl)
                     Case "chkAllowManualEntry"
-                        chkAllowManualEntry = Application.Run("FormCheckbox", ModNum, cStr_sender)
+                        chkAllowManualEntry = Application.Run("FormCheckbox", ModNum, strCtrl)
                     Case "chkDisplaySheetTabs"
-                        chkDisplaySheetTabs = Application.Run("FormCheckbox", ModNum, cStr_sender)
+                        chkDisplaySheetTabs = Application.Run("FormCheckbox", ModNum, strCtrl)
                     Case "chkHideExcelBars"
-                        chkHideExcelBars = Application.Run("FormCheckbox", ModNum, cStr_sender)
+                        chkHideExcelBars = Application.Run("FormCheckbox", ModNum, strCtrl)
                     Case "chkHideFormularBar"
-                        chkHideFormularBar = Application.Run("FormCheckbox", ModNum, cStr_sender)
+                        chkHideFormularBar = Application.Run("FormCheckbox", ModNum, strCtrl)
                     Case "chkPrintExtendedProject"
-                        chkPrintExtendedProject = Application.Run("FormCheckbox", ModNum, cStr_sender)
+                        chkPrintExtendedProject = Application.Run("FormCheckbox", ModNum, strCtrl)
                     Case "chkPrintFormulaSection"
-                        chkPrintFormulaSection = Application.Run("FormCheckbox", ModNum, cStr_sender)
+                        chkPrintFormulaSection = Application.Run("FormCheckbox", ModNum, strCtrl)
                     Case "chkShowExtendedProject"
-                        chkShowExtendedProject = Application.Run("FormCheckbox", ModNum, cStr_sender)
+                        chkShowExtendedProject = Application.Run("FormCheckbox", ModNum, strCtrl)
                     Case "chkShowFormulaSection"
-                        chkShowFormulaSection = Application.Run("FormCheckbox", ModNum, cStr_sender)
+                        chkShowFormulaSection = Application.Run("FormCheckbox", ModNum, strCtrl)
 
                     Case "cmdCancel"
-                        cmdCancel = Application.Run("FormButton", ModNum, cStr_sender)
+                        cmdCancel = Application.Run("FormButton", ModNum, strCtrl)
                     Case "cmdFindPort"
-                        cmdFindPort = Application.Run("FormButton", ModNum, cStr_sender)
+                        cmdFindPort = Application.Run("FormButton", ModNum, strCtrl)
                     Case "cmdOK"
-                        cmdOK = Application.Run("FormButton", ModNum, cStr_sender)
+                        cmdOK = Application.Run("FormButton", ModNum, strCtrl)
 
                     Case "txtAutotestWait"
                         txtAutotestWait = frmThis.Controls(i - 1)

@@ -95,7 +95,7 @@ Namespace TorreLin
 'Create a private function to manipulate boolean flags to
 'determine which readings should be used
 
-            Dim b1, b10, b100 As Integer
+            Dim LossDirection, Combination, ORLDirection As Integer
             Dim result As Boolean
 
             'Initialize values
@@ -109,16 +109,15 @@ Namespace TorreLin
             '0 means undefined
             '1 means A port
             '2 means B port
-            b10 = (10 * ConnectedMeter) + MeterRefLocation
-            b1 = TestDirection Mod 10
-            ' Despite the name, this is the tens digit of TestDirection, which holds the ORL
-            ' choice.
-            b100 = TestDirection \ 10
+            Combination = (10 * ConnectedMeter) + MeterRefLocation
+            LossDirection = TestDirection Mod 10
+            ' The tens digit of TestDirection holds the ORL choice.
+            ORLDirection = TestDirection \ 10
 
 
         'Managing best choices of test...
-            If b1 = 1 Then      'Test from A to B.  B is remote
-                Select Case b10
+            If LossDirection = 1 Then      'Test from A to B.  B is remote
+                Select Case Combination
                     Case Is = 10 'Reference from remote, loss from remote
                         UseReference = False
                         UseLossReading = False
@@ -143,8 +142,8 @@ Namespace TorreLin
                     Case Is = 13, 14, 15, 16, 17, 18, 19
                 End Select
 'A local, B remote - test from A to B from an A local reference
-            ElseIf b1 = 2 Then      'Test from B to A - A is local and B is remote
-                Select Case b10
+            ElseIf LossDirection = 2 Then      'Test from B to A - A is local and B is remote
+                Select Case Combination
                     Case Is = 10 'Reference from remote, loss from B remote
                         UseReference = False
                         UseLossReading = True
@@ -165,7 +164,7 @@ Namespace TorreLin
                         UseLossReading = False
                     Case Is = 13, 14, 15, 16, 17, 18, 19
                 End Select
-            ElseIf b1 = 0 Then 'Both loss directions are tested
+            ElseIf LossDirection = 0 Then 'Both loss directions are tested
                 UseLossReading = True
                 ' A manual reference (0) leaves UseReference False even though loss is read.
                 If MeterRefLocation = 0 Then
@@ -181,11 +180,11 @@ Namespace TorreLin
 
 
             'Time to manage the ORL test setups
-            b10 = (10 * ConnectedMeter) + b100
-            ' Here b10 is 10 * ConnectedMeter + the ORL digit. ORL is used only when the ticked
-            ' ORL ends include the meter's end (meter 1 with digit 1 or 3, meter 2 with digit 2 or
-            ' 3). Digit 0 never uses ORL.
-            Select Case b10
+            Combination = (10 * ConnectedMeter) + ORLDirection
+            ' Here Combination is 10 * ConnectedMeter + the ORL digit. ORL is used only when the
+            ' ticked ORL ends include the meter's end (meter 1 with digit 1 or 3, meter 2 with digit
+            ' 2 or 3). Digit 0 never uses ORL.
+            Select Case Combination
                 Case Is = 10 'Local meter at A, no ORL Readings
                     UseORLReading = False
                 Case Is = 11 'Local meter at A, ORL's at A
@@ -225,8 +224,8 @@ Namespace TorreLin
         Private Function RevalDirections()
 'Manage the test directions and make sure they are not all disabled
 
-            Dim gA, gB As Integer
-            Dim d As Object
+            Dim LossDirection, ORLDirection As Integer
+            Dim Valid As Object
 
 
             'Evaluate true/false conditions for test directions
@@ -240,40 +239,40 @@ Namespace TorreLin
             'either contains reference information or information contained
             'within the measurement.
             If (chkLossTestAtoB.Value = True) And (chkLossTestBtoA.Value = True) Then
-                gA = 0      'Both directions enabled
+                LossDirection = 0      'Both directions enabled
             ElseIf (chkLossTestAtoB.Value = True) And (chkLossTestBtoA.Value = False) Then
-                gA = 1      'A to B enabled
+                LossDirection = 1      'A to B enabled
             ElseIf (chkLossTestAtoB.Value = False) And (chkLossTestBtoA.Value = True) Then
-                gA = 2      'B to A enabled
+                LossDirection = 2      'B to A enabled
             Else
-                gA = 3      'Both directions disabled
+                LossDirection = 3      'Both directions disabled
             End If
 
 
-            ' The encoding here is the reverse of gA: 0 means none and 3 means both.
+            ' The encoding here is the reverse of LossDirection: 0 means none and 3 means both.
             ' ValidateRefLogic depends on both encodings as they stand.
             If (chkORLTestAtA.Value = True) And (chkORLTestAtB.Value = False) Then
-                gB = 1      'Test at A selected
+                ORLDirection = 1      'Test at A selected
             ElseIf (chkORLTestAtA.Value = False) And (chkORLTestAtB.Value = True) Then
-                gB = 2      'Test at B selected
+                ORLDirection = 2      'Test at B selected
             ElseIf (chkORLTestAtA.Value = True) And (chkORLTestAtB.Value = True) Then
-                gB = 3      'Tests at A and B enabled
+                ORLDirection = 3      'Tests at A and B enabled
             Else
-                gB = 0      'Both directions disabled
+                ORLDirection = 0      'Both directions disabled
             End If
 
 
-            If gA = 3 And gB = 0 Then
-                d = False
+            If LossDirection = 3 And ORLDirection = 0 Then
+                Valid = False
             Else
                 ' For example, A to B loss with ORL at B gives 1 + 2 * 10 = 21. ValidateRefLogic
                 ' splits this back with Mod 10 and \ 10.
-                d = True
+                Valid = True
                 'Some value in evaluating the 100 digit
-                TestDirection = gA + (gB * 10)
+                TestDirection = LossDirection + (ORLDirection * 10)
             End If
 
-            Return d
+            Return Valid
 
         End Function
 
@@ -395,7 +394,7 @@ Namespace TorreLin
 
         Private Sub ConnectHandler()
             Dim i As Integer
-            Dim s As String
+            Dim strCtrl As String
 
             'Build forms and controls
 
@@ -403,31 +402,31 @@ Namespace TorreLin
             Try
                 ' The Controls collection is zero-based, hence i - 1.
                 For i = 1 To frmThis.Controls.Count
-                    s = frmThis.Controls.Item(i - 1).Name
-                    Select Case s
+                    strCtrl = frmThis.Controls.Item(i - 1).Name
+                    Select Case strCtrl
                         ' Event-bearing controls are fetched through host macros by name so the
                         ' WithEvents fields get a usable reference. Any exception ends the loop,
                         ' and the remaining controls stay as they were.
-                        Case "cmdOK" : cmdOK = General.Application.Run("FormButton", ModNum, s)
-                        Case "cmdApply" : cmdApply = General.Application.Run("FormButton", ModNum, s)
-                        Case "cmdCancel" : cmdCancel = General.Application.Run("FormButton", ModNum, s)
+                        Case "cmdOK" : cmdOK = General.Application.Run("FormButton", ModNum, strCtrl)
+                        Case "cmdApply" : cmdApply = General.Application.Run("FormButton", ModNum, strCtrl)
+                        Case "cmdCancel" : cmdCancel = General.Application.Run("FormButton", ModNum, strCtrl)
 
-                        Case "chkRefManual" : chkRefManual = General.Application.Run("FormCheckbox", ModNum, s)
-                        Case "chkEnableHoldForm" : chkEnableHoldForm = General.Application.Run("FormCheckbox", ModNum, s)
-                        Case "chkLossTestAtoB" : chkLossTestAtoB = General.Application.Run("FormCheckbox", ModNum, s)
-                        Case "chkLossTestBtoA" : chkLossTestBtoA = General.Application.Run("FormCheckbox", ModNum, s)
-                        Case "chkORLTestAtA" : chkORLTestAtA = General.Application.Run("FormCheckbox", ModNum, s)
-                        Case "chkORLTestAtB" : chkORLTestAtB = General.Application.Run("FormCheckbox", ModNum, s)
-                        Case "chkKeepSourceOn" : chkKeepSourceOn = General.Application.Run("FormCheckbox", ModNum, s)
+                        Case "chkRefManual" : chkRefManual = General.Application.Run("FormCheckbox", ModNum, strCtrl)
+                        Case "chkEnableHoldForm" : chkEnableHoldForm = General.Application.Run("FormCheckbox", ModNum, strCtrl)
+                        Case "chkLossTestAtoB" : chkLossTestAtoB = General.Application.Run("FormCheckbox", ModNum, strCtrl)
+                        Case "chkLossTestBtoA" : chkLossTestBtoA = General.Application.Run("FormCheckbox", ModNum, strCtrl)
+                        Case "chkORLTestAtA" : chkORLTestAtA = General.Application.Run("FormCheckbox", ModNum, strCtrl)
+                        Case "chkORLTestAtB" : chkORLTestAtB = General.Application.Run("FormCheckbox", ModNum, strCtrl)
+                        Case "chkKeepSourceOn" : chkKeepSourceOn = General.Application.Run("FormCheckbox", ModNum, strCtrl)
 
-                        Case "optRefLocal" : optRefLocal = General.Application.Run("FormOptionButton", ModNum, s)
-                        Case "optRefRemote" : optRefRemote = General.Application.Run("FormOptionButton", ModNum, s)
-                        Case "optDualWavelength" : optDualWavelength = General.Application.Run("FormOptionButton", ModNum, s)
-                        Case "optSingleWavelength1st" : optSingleWavelength1st = General.Application.Run("FormOptionButton", ModNum, s)
-                        Case "optSingleWavelength2nd" : optSingleWavelength2nd = General.Application.Run("FormOptionButton", ModNum, s)
+                        Case "optRefLocal" : optRefLocal = General.Application.Run("FormOptionButton", ModNum, strCtrl)
+                        Case "optRefRemote" : optRefRemote = General.Application.Run("FormOptionButton", ModNum, strCtrl)
+                        Case "optDualWavelength" : optDualWavelength = General.Application.Run("FormOptionButton", ModNum, strCtrl)
+                        Case "optSingleWavelength1st" : optSingleWavelength1st = General.Application.Run("FormOptionButton", ModNum, strCtrl)
+                        Case "optSingleWavelength2nd" : optSingleWavelength2nd = General.Application.Run("FormOptionButton", ModNum, strCtrl)
 
-                        Case "cboWavelength1" : cboWavelength1 = General.Application.Run("FormCombo", ModNum, s)
-                        Case "cboWavelength2" : cboWavelength2 = General.Application.Run("FormCombo", ModNum, s)
+                        Case "cboWavelength1" : cboWavelength1 = General.Application.Run("FormCombo", ModNum, strCtrl)
+                        Case "cboWavelength2" : cboWavelength2 = General.Application.Run("FormCombo", ModNum, strCtrl)
 
                         ' These controls raise no handled events and are taken straight from the
                         ' collection.

@@ -74,8 +74,6 @@ Public Class frmKitsPrefs
         .CheckShowBottomLogArea = CType(IIf(CType(CheckShowBottomLogArea.Value, Boolean), "TRUE", "FALSE"), Boolean)
       End With
 
-      If chkAllowManualEntry.Value = False Then
-      End If
       ' Canceled is only cleared here; the Cancel path never touches it.
       Canceled = False
       frmThis = Nothing
@@ -117,58 +115,58 @@ Public Class frmKitsPrefs
   End Sub
 
   ''' <summary>
-  ''' Controls is zero-based, hence xx - 1. Controls with event handlers are fetched through the
+  ''' Controls is zero-based, hence i - 1. Controls with event handlers are fetched through the
   ''' host's macros by name, while the rest are cast directly. Names not listed are ignored. An
   ''' error ends the loop, leaving later controls unbound.
   ''' </summary>
   Private Sub ConnectHandler()
     Try
-      Dim xx As Int32, yy As String
-      For xx = 1 To frmThis.Controls.Count
-        yy = CType(frmThis.Controls.Item(xx - 1).Name, String)
-        Select Case yy
+      Dim i As Int32, strCtrl As String
+      For i = 1 To frmThis.Controls.Count
+        strCtrl = frmThis.Controls.Item(i - 1).Name
+        Select Case strCtrl
           Case "cboPort"
-            cboPort = CType(General.Application.Run("FormCombo", ModNum, yy), MSForms.ComboBox)
+            cboPort = CType(General.Application.Run("FormCombo", ModNum, strCtrl), MSForms.ComboBox)
           Case "CheckShowBottomLogArea"
-            CheckShowBottomLogArea = CType(General.Application.Run("FormCheckbox", ModNum, yy), MSForms.CheckBox)
+            CheckShowBottomLogArea = CType(General.Application.Run("FormCheckbox", ModNum, strCtrl), MSForms.CheckBox)
           Case "chkAllowManualEntry"
-            chkAllowManualEntry = CType(General.Application.Run("FormCheckbox", ModNum, yy), MSForms.CheckBox)
+            chkAllowManualEntry = CType(General.Application.Run("FormCheckbox", ModNum, strCtrl), MSForms.CheckBox)
           Case "chkDisplaySheetTabs"
-            chkDisplaySheetTabs = CType(General.Application.Run("FormCheckbox", ModNum, yy), MSForms.CheckBox)
+            chkDisplaySheetTabs = CType(General.Application.Run("FormCheckbox", ModNum, strCtrl), MSForms.CheckBox)
           Case "chkHideExcelBars"
-            chkHideExcelBars = CType(General.Application.Run("FormCheckbox", ModNum, yy), MSForms.CheckBox)
+            chkHideExcelBars = CType(General.Application.Run("FormCheckbox", ModNum, strCtrl), MSForms.CheckBox)
           Case "chkHideFormularBar"
-            chkHideFormularBar = CType(General.Application.Run("FormCheckbox", ModNum, yy), MSForms.CheckBox)
+            chkHideFormularBar = CType(General.Application.Run("FormCheckbox", ModNum, strCtrl), MSForms.CheckBox)
           Case "chkPrintExtendedProject"
-            chkPrintExtendedProject = CType(General.Application.Run("FormCheckbox", ModNum, yy), MSForms.CheckBox)
+            chkPrintExtendedProject = CType(General.Application.Run("FormCheckbox", ModNum, strCtrl), MSForms.CheckBox)
           Case "chkPrintFormulaSection"
-            chkPrintFormulaSection = CType(General.Application.Run("FormCheckbox", ModNum, yy), MSForms.CheckBox)
+            chkPrintFormulaSection = CType(General.Application.Run("FormCheckbox", ModNum, strCtrl), MSForms.CheckBox)
           Case "chkShowExtendedProject"
-            chkShowExtendedProject = CType(General.Application.Run("FormCheckbox", ModNum, yy), MSForms.CheckBox)
+            chkShowExtendedProject = CType(General.Application.Run("FormCheckbox", ModNum, strCtrl), MSForms.CheckBox)
           Case "chkShowFormulaSection"
-            chkShowFormulaSection = CType(General.Application.Run("FormCheckbox", ModNum, yy), MSForms.CheckBox)
+            chkShowFormulaSection = CType(General.Application.Run("FormCheckbox", ModNum, strCtrl), MSForms.CheckBox)
           Case "cmdCancel"
-            cmdCancel = CType(General.Application.Run("FormButton", ModNum, yy), MSForms.CommandButton)
+            cmdCancel = CType(General.Application.Run("FormButton", ModNum, strCtrl), MSForms.CommandButton)
           Case "cmdFindPort"
-            cmdFindPort = CType(General.Application.Run("FormButton", ModNum, yy), MSForms.CommandButton)
+            cmdFindPort = CType(General.Application.Run("FormButton", ModNum, strCtrl), MSForms.CommandButton)
           Case "cmdOK"
-            cmdOK = CType(General.Application.Run("FormButton", ModNum, yy), MSForms.CommandButton)
+            cmdOK = CType(General.Application.Run("FormButton", ModNum, strCtrl), MSForms.CommandButton)
           Case "txtAutotestWait"
-            txtAutotestWait = CType(frmThis.Controls.Item(xx - 1), MSForms.TextBox)
+            txtAutotestWait = CType(frmThis.Controls.Item(i - 1), MSForms.TextBox)
           Case "MultiPage1"
-            MultiPage1 = CType(frmThis.Controls.Item(xx - 1), MSForms.MultiPage)
+            MultiPage1 = CType(frmThis.Controls.Item(i - 1), MSForms.MultiPage)
           Case "Frame1"
-            Frame1 = CType(frmThis.Controls.Item(xx - 1), MSForms.Frame)
+            Frame1 = CType(frmThis.Controls.Item(i - 1), MSForms.Frame)
           Case "Frame2"
-            Frame2 = CType(frmThis.Controls.Item(xx - 1), MSForms.Frame)
+            Frame2 = CType(frmThis.Controls.Item(i - 1), MSForms.Frame)
           Case "Frame3"
-            Frame3 = CType(frmThis.Controls.Item(xx - 1), MSForms.Frame)
+            Frame3 = CType(frmThis.Controls.Item(i - 1), MSForms.Frame)
           Case "Label1"
-            Label1 = CType(frmThis.Controls.Item(xx - 1), MSForms.Label)
+            Label1 = CType(frmThis.Controls.Item(i - 1), MSForms.Label)
           Case "Label3"
-            Label3 = CType(frmThis.Controls.Item(xx - 1), MSForms.Label)
+            Label3 = CType(frmThis.Controls.Item(i - 1), MSForms.Label)
           Case "Label4"
-            Label4 = CType(frmThis.Controls.Item(xx - 1), MSForms.Label)
+            Label4 = CType(frmThis.Controls.Item(i - 1), MSForms.Label)
         End Select
       Next
     Catch ex As Exception

@@ -45,10 +45,10 @@ Partial Public Class frmLocationSetup
     ''' failed check leaves neither set.
     ''' </summary>
     Private Function ValidateRefLogic() As Boolean
-        Dim tempBool As Boolean
-        Dim switchvar As Integer
+        Dim Valid As Boolean
+        Dim Combination As Integer
 
-        tempBool = False
+        Valid = False
         UseReference = False
         UseLossReading = False
         ' ListIndex is -1 when no meter location is picked. In that case both flags stay False and
@@ -58,9 +58,9 @@ Partial Public Class frmLocationSetup
             ' (ConnectedMeter 2) with MeterRefLocation 1 gives 21. Codes are only distinct while
             ' MeterRefLocation stays within 0 to 9. Any code not listed below leaves both flags
             ' False.
-            switchvar = 10 * ConnectedMeter + MeterRefLocation
+            Combination = 10 * ConnectedMeter + MeterRefLocation
             If TestDirection = 1 Then
-                Select Case switchvar
+                Select Case Combination
                     Case 10
                         UseReference = False : UseLossReading = False
                     Case 11
@@ -75,7 +75,7 @@ Partial Public Class frmLocationSetup
                         UseReference = False : UseLossReading = True
                 End Select
             ElseIf TestDirection = 2 Then
-                Select Case switchvar
+                Select Case Combination
                     Case 10
                         UseReference = False : UseLossReading = True
                     Case 11
@@ -93,9 +93,9 @@ Partial Public Class frmLocationSetup
                 UseLossReading = True
                 If MeterRefLocation <> 0 Then UseReference = True
             End If
-            If UseLossReading Or UseReference Then tempBool = True
+            If UseLossReading Or UseReference Then Valid = True
         End If
-        Return tempBool
+        Return Valid
     End Function
 
     Private Sub cmdApply_Click() Handles cmdApply.Click

@@ -218,17 +218,17 @@ Partial Public Class frmPassFailSetup
     Public Sub GetStandardValues(ByVal FibreMode As String, ByVal Lambda As Integer, ByRef FA As Double, ByRef SL As Double, ByRef CR As Double, ByRef CL As Double, ByRef UA As Double, ByRef OL As Double)
 
         Dim A As Double, B As Double, C As Double, D As Double, E As Double, F As Double, G As Double, H As Double, I As Double
-        Dim USCustomary As Boolean
+        Dim Metric As Boolean
         ' The flag holds Excel's xlMetric setting. When it is True the attenuation figures are
         ' used as written; when False they are multiplied by 1.6, so 0.7 becomes 1.12 and 3
         ' becomes 4.8.
-        USCustomary = General.Application.International(Excel.XlApplicationInternational.xlMetric)
+        Metric = General.Application.International(Excel.XlApplicationInternational.xlMetric)
         Select Case FibreMode
             Case "MM"
                 If Lambda = 850 Then
                     'All modes
                     'Datacom
-                    FA = IIf(USCustomary, 3, 4.8)
+                    FA = IIf(Metric, 3, 4.8)
                     SL = 0.1
                     CR = 4
                     CL = 0.4
@@ -238,7 +238,7 @@ Partial Public Class frmPassFailSetup
                 If Lambda = 1300 Then
                     'All modes
                     'Datacom
-                    FA = IIf(USCustomary, 0.7, 1.12)
+                    FA = IIf(Metric, 0.7, 1.12)
                     SL = 0.1
                     CR = 4
                     CL = 0.4
@@ -268,7 +268,7 @@ Partial Public Class frmPassFailSetup
                 End If
                 ' Scaling comes before rounding. At 1310 nm this gives 0.35 with the flag True,
                 ' and 0.352 × 1.6 ≈ 0.563, rounded to 0.56, with it False.
-                FA = IIf(USCustomary, FA, 1.6 * FA)
+                FA = IIf(Metric, FA, 1.6 * FA)
                 FA = Math.Round(FA, 2)
                 SL = 0.1
                 CR = 4
