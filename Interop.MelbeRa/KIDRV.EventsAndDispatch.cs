@@ -64,28 +64,12 @@ namespace Interop.MelbeRa {
         
         private void Init() {
             global::System.Runtime.InteropServices.UCOMIConnectionPoint tmpConnectionPoint = null;
-            global::System.Guid tmpIID = new System.Guid(new byte[] {
-                        64,
-                        254,
-                        240,
-                        70,
-                        57,
-                        234,
-                        210,
-                        17,
-                        191,
-                        187,
-                        68,
-                        69,
-                        83,
-                        84,
-                        0,
-                        0});
+            global::System.Guid tmpIID = typeof(_KIMeterEvents).GUID;
             // The connection point is looked up on the container by the event interface's IID.
             // FindConnectionPoint returns it through an out parameter, which is then stored for
             // Advise and Unadvise.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((global::System.Runtime.InteropServices.UCOMIConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             // A new helper list is created whenever the connection point is re-found. The last
             // remove sets the list to null, so the list only exists while a connection point is
             // held.
@@ -360,7 +344,7 @@ namespace Interop.MelbeRa {
     }
     
     [global::System.Runtime.InteropServices.GuidAttribute("D8F3BBF0-292A-4903-BE34-1E6FE505DA6A")]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | global::System.Runtime.InteropServices.TypeLibTypeFlags.FDual)]
     [global::System.Runtime.InteropServices.ComImportAttribute()]
     public interface IConnHolder {
         
@@ -395,7 +379,7 @@ namespace Interop.MelbeRa {
     }
     
     [global::System.Runtime.InteropServices.GuidAttribute("1AC6A0E9-0593-42EC-BA4A-51ED33A6C8DB")]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | global::System.Runtime.InteropServices.TypeLibTypeFlags.FDual)]
     [global::System.Runtime.InteropServices.ComImportAttribute()]
     public interface IErrMsgs {
         
@@ -414,7 +398,7 @@ namespace Interop.MelbeRa {
     }
     
     [global::System.Runtime.InteropServices.GuidAttribute("F55C857F-2520-41D1-A54D-75E5D345959B")]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | global::System.Runtime.InteropServices.TypeLibTypeFlags.FDual)]
     [global::System.Runtime.InteropServices.ComImportAttribute()]
     public interface IKIATData {
         
@@ -424,7 +408,7 @@ namespace Interop.MelbeRa {
     }
     
     [global::System.Runtime.InteropServices.GuidAttribute("C751B5DD-9AD3-42DB-853B-A2B991C779E2")]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | global::System.Runtime.InteropServices.TypeLibTypeFlags.FDual)]
     [global::System.Runtime.InteropServices.ComImportAttribute()]
     public interface IKIMemData {
         
@@ -480,7 +464,7 @@ namespace Interop.MelbeRa {
     }
     
     [global::System.Runtime.InteropServices.GuidAttribute("FEC8D200-7E54-49A0-A548-F6BF4220F52F")]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | global::System.Runtime.InteropServices.TypeLibTypeFlags.FDual)]
     [global::System.Runtime.InteropServices.ComImportAttribute()]
     public interface IKIMeter {
         
@@ -565,7 +549,7 @@ namespace Interop.MelbeRa {
     }
     
     [global::System.Runtime.InteropServices.GuidAttribute("2B3FAC6B-BECE-49E7-BB17-0119A768D7B8")]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | global::System.Runtime.InteropServices.TypeLibTypeFlags.FDual)]
     [global::System.Runtime.InteropServices.ComImportAttribute()]
     public interface IKIMeterCtl {
         
@@ -616,7 +600,7 @@ namespace Interop.MelbeRa {
     }
     
     [global::System.Runtime.InteropServices.GuidAttribute("FBCA64CF-2208-44EA-8775-2C9CB38FEFC4")]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable | global::System.Runtime.InteropServices.TypeLibTypeFlags.FDual)]
     [global::System.Runtime.InteropServices.ComImportAttribute()]
     public interface IKISource {
         
