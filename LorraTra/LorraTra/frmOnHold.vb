@@ -8,14 +8,14 @@ Public Class frmOnHold
     Public EnableRemoteHold As Boolean
 
     Private Sub frmOnHold_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim UIresourcedir As String
+        Dim strAssemblyLocation As String
         Dim MyCulture As CultureInfo
 
-        UIresourcedir = System.Reflection.Assembly.GetExecutingAssembly.Location
+        strAssemblyLocation = System.Reflection.Assembly.GetExecutingAssembly.Location
         MyCulture = CultureInfo.CurrentUICulture
         ' Captions fall back to the shared lookup when no folder named after the two-letter UI
         ' language sits beside the assembly.
-        If (Not (System.IO.Directory.Exists(Path.GetDirectoryName(UIresourcedir) & "\" & MyCulture.TwoLetterISOLanguageName))) Then
+        If (Not (System.IO.Directory.Exists(Path.GetDirectoryName(strAssemblyLocation) & "\" & MyCulture.TwoLetterISOLanguageName))) Then
             Me.Text = General.LegacyError(1029031, 1)
             Me.Label1.Text = General.LegacyError(1029031, 2)
             Me.cmdClearHold.Text = General.LegacyError(1029031, 3)
